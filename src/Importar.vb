@@ -1,0 +1,222 @@
+Option Compare Text
+
+Imports System.IO
+Imports System.Text
+
+Public Class Importar
+
+    Private Sub Importar_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Tablero.ChangeFont(Me.Font)
+        Me.Icon = Tablero.Icon
+        ChangeLocaleCultureRunTime(Me, Nothing, Me.ToolTip1, True)
+    End Sub
+
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBackCard.Click
+        Dim imagen As Bitmap
+        Dim OperacionArchivo As New OpenFileDialog()
+        Dim numeroArchivos As Integer = 0
+
+        ' Mostramos los archivos graficos de tipo PNG, Bitmap, JPEG o Icono.
+        With OperacionArchivo
+            .Title = My.Resources.Text.IMPORT_TITLE_BACKCARD
+            .Filter = My.Resources.Text.IMPORT_FILTER
+            .AddExtension = True
+            .Multiselect = False
+            .ShowDialog()
+        End With
+
+        Me.Cursor = Cursors.WaitCursor
+
+        ' Si no selecciona ninguno, salimos de la subrutina
+        numeroArchivos = OperacionArchivo.FileNames.Count()
+
+        ' A cancelled dialog leaves FileNames empty, so this count is what ends the handler on
+        ' cancel.
+        If numeroArchivos = 0 Then
+            Me.Cursor = Cursors.Default
+            Exit Sub
+        End If
+
+        ' Multiselect is off, so this runs at most once.
+        For Each sFichero As String In OperacionArchivo.FileNames
+            Try
+                imagen = New Bitmap(sFichero)
+                Me.pbBackCard.Image = imagen
+                ' Tag keeps the chosen path, which btnSave stores instead of the image.
+                Me.pbBackCard.Tag = sFichero
+                Me.ToolTip1.SetToolTip(pbBackCard, sFichero)
+            Catch ex As Exception
+                MsgBox(String.Format(My.Resources.Text.IMPORT_LOAD_IMAGE_ERROR, ""), CType(MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, MsgBoxStyle), My.Application.Info.Trademark)
+                Tablero.ErrorLog(ex)
+                Me.Cursor = Cursors.Default
+                Exit Sub
+            End Try
+        Next
+
+        OperacionArchivo.Dispose()
+        Me.Cursor = Cursors.Default
+    End Sub
+
+    Private Sub btnCards_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCards.Click
+        Dim imagen As Bitmap
+        Dim OperacionArchivo As New OpenFileDialog
+        Dim numeroArchivos As Integer = 0
+
+        ' Mostramos los archivos graficos de tipo PNG, Bitmap, JPEG o Icono.
+        With OperacionArchivo
+            .Title = My.Resources.Text.IMPORT_TITLE_FRONTCARD
+            .Filter = My.Resources.Text.IMPORT_FILTER
+            .AddExtension = True
+            .Multiselect = True
+            .ShowDialog()
+        End With
+
+        Me.Cursor = Cursors.WaitCursor
+
+        ' Si no selecciona ninguno, salimos de la subrutina
+        numeroArchivos = OperacionArchivo.FileNames.Count()
+
+        If numeroArchivos = 0 Then
+            Me.Cursor = Cursors.Default
+            Exit Sub
+        End If
+
+        ' Elegimos al menos 22 cartas
+        If numeroArchivos < 22 Then
+            Me.Cursor = Cursors.Default
+            ' Answering Yes goes on with fewer than 22 cards; only No cancels.
+            If MsgBox(String.Format(My.Resources.Text.IMPORT_IMAGES_MIN, numeroArchivos.ToString()), CType(MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, MsgBoxStyle), My.Application.Info.Trademark) = MsgBoxResult.No Then Exit Sub
+        End If
+
+        ' Elegimos 78 cartas
+        If numeroArchivos > 78 Then
+            Me.Cursor = Cursors.Default
+            ' MsgBox with OkOnly returns Ok, which converts to True, so more than 78 files always
+            ' ends the handler here.
+            If MsgBox(String.Format(My.Resources.Text.IMPORT_IMAGES_MAX, numeroArchivos.ToString()), CType(MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation, MsgBoxStyle), My.Application.Info.Trademark) Then Exit Sub
+        End If
+
+        ' Vaciamos todos los elementos del comboBox
+        cmbCartas.Items.Clear()
+
+        For Each sFichero As String In OperacionArchivo.FileNames
+            Try
+                imagen = New Bitmap(sFichero)
+                Me.pbCard.Image = imagen
+                ' Each entry is "name =path", e.g. "As.png =C:\Cartas\As.png"; the combo is
+                ' sorted, so entries follow the file name, not the selection order.
+                Me.cmbCartas.Items.Add(sFichero.Substring(sFichero.LastIndexOf("\") + 1) & " =" & sFichero)
+                ' Selecting the entry raises SelectedIndexChanged, which loads the image again
+                ' from the path and sets the tooltip.
+                Me.cmbCartas.SelectedItem = sFichero.Substring(sFichero.LastIndexOf("\") + 1) & " =" & sFichero
+            Catch ex As Exception
+                Me.Cursor = Cursors.Default
+                MsgBox(String.Format(My.Resources.Text.IMPORT_LOAD_IMAGE_ERROR, ""), CType(MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, MsgBoxStyle), My.Application.Info.Trademark)
+                Tablero.ErrorLog(ex)
+                ' A failing file ends the import; entries added before it stay in the list.
+                Exit Sub
+            End Try
+        Next
+
+        OperacionArchivo.Dispose()
+        Me.Cursor = Cursors.Default
+    End Sub
+
+    Private Sub cmbCartas_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbCartas.SelectedIndexChanged
+        Me.Cursor = Cursors.WaitCursor
+        Dim seleccionado As ComboBox = CType(sender, ComboBox)
+        Dim imagen As Bitmap
+        Dim sAux As String
+
+        sAux = seleccionado.SelectedItem.ToString()
+        ' Keeps the text after the last "=", turning "As.png =C:\Cartas\As.png" into
+        ' "C:\Cartas\As.png".
+        sAux = sAux.Substring(sAux.LastIndexOf("=") + 1)
+        Me.ToolTip1.SetToolTip(pbCard, sAux)
+
+        Try
+            imagen = New Bitmap(sAux)
+            Me.pbCard.Image = imagen
+        Catch ex As Exception
+            MsgBox(String.Format(My.Resources.Text.IMPORT_LOAD_IMAGE_ERROR, ""), CType(MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, MsgBoxStyle), My.Application.Info.Trademark)
+            Tablero.ErrorLog(ex)
+        End Try
+        Me.Cursor = Cursors.Default
+    End Sub
+
+    Friend Function ConvertToByteArray(ByVal imagen As Image) As Byte()
+        Dim ms As New MemoryStream
+        ' Always encodes as PNG, whatever the source format.
+        imagen.Save(ms, Drawing.Imaging.ImageFormat.Png)
+        Return ms.ToArray
+    End Function
+
+    Friend Function ConvertByteArrayToImage(ByVal imagen() As Byte) As Image
+        Try
+            Dim ms As New MemoryStream(imagen)
+            Return Drawing.Image.FromStream(ms)
+        Catch ex As Exception
+            MsgBox(String.Format(My.Resources.Text.IMPORT_LOAD_IMAGE_ERROR, ""), CType(MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, MsgBoxStyle), My.Application.Info.Trademark)
+            Tablero.ErrorLog(ex)
+            ' Callers get Nothing after the message has been shown.
+            Return Nothing
+        End Try
+    End Function
+
+    Friend Function ArrayToString(ByVal bytes As Byte(), Optional ByVal format As String = Nothing) As String
+        If bytes.Length = 0 Then
+            Return String.Empty
+        End If
+        Dim builder As New StringBuilder(bytes.Length * 4)
+        Dim num As Byte
+        For Each num In bytes
+            builder.Append(Chr(num))
+        Next num
+        Return builder.ToString
+    End Function
+
+    Friend Function StringToArray(ByVal s As System.String) As Byte()
+        Dim bytes As Byte() = Nothing
+        ' Under VB string comparison Nothing also equals "", so both return Nothing rather than an
+        ' empty array.
+        If (s = "") Then Return bytes
+        bytes = System.Text.Encoding.ASCII.GetBytes(s)
+        Return bytes
+    End Function
+
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
+
+        ' AndAlso binds tighter than OrElse, so the message shows for an empty name or when either
+        ' picture box has no image.
+        If txtBaraja.Text IsNot Nothing AndAlso _
+           txtBaraja.Text = "" OrElse _
+           pbCard.Image Is Nothing OrElse _
+           pbBackCard.Image Is Nothing Then
+
+            MsgBox(My.Resources.Text.IMPORT_TXT, CType(MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, MsgBoxStyle), My.Application.Info.Trademark)
+            Exit Sub
+        End If
+
+        Dim count As Integer = cmbCartas.Items.Count
+        ' With no entries the upper bound is -1, which gives an empty array.
+        Dim cards(count - 1) As String
+
+
+        For i = 0 To count - 1
+            cards(i) = cmbCartas.Items.Item(i).ToString
+        Next i
+
+        ' Positions are fixed: name, back-card path (Nothing if none was chosen), the "name =path"
+        ' entries, then the checkbox state.
+        Dim ResultSet As New ArrayList
+        ResultSet.Add(txtBaraja.Text)
+        ResultSet.Add(pbBackCard.Tag)
+        ResultSet.Add(cards)
+        ResultSet.Add(chkDefaulDefinition.Checked)
+
+        SetSetting("Importar", ResultSet)
+
+
+    End Sub
+
+End Class
