@@ -219,4 +219,68 @@ Public Class Importar
 
     End Sub
 
+    ''' <summary>
+    ''' Stores what the form gathered. For "Importar" the values are the deck's name, the back-card
+    ''' path (Nothing for the default back), the "name =path" card entries and whether to copy the
+    ''' Ludus Triumphorum definitions: they become table [C&lt;NAME&gt;] with the back at ID 0 and
+    ''' the cards at ID 1..n, and the deck is added to the Baraja menu.
+    ''' </summary>
+    Private Sub SetSetting(ByVal Key As String, ByVal Values As ArrayList)
+
+        If Key <> "Importar" Then Exit Sub
+
+        Dim Nombre As String = Values(0).ToString.Trim.ToUpper
+        Dim Baraja As New DataTable("C" & Nombre)
+        Dim Definiciones As DataTable = Nothing
+        Dim ta As System.Data.OleDb.OleDbDataAdapter = Nothing
+        Dim ds As DataSet = Nothing
+
+        If Tablero.IsTableExist(Baraja.TableName) Then
+            MsgBox(String.Format(My.Resources.Text.SET_ALREADY_EXIST, Nombre), MsgBoxStyle.Exclamation, My.Application.Info.Trademark)
+            Exit Sub
+        End If
+
+        Baraja.PrimaryKey = New DataColumn() {Baraja.Columns.Add("ID", GetType(Integer))}
+        Baraja.Columns.Add("ARCANO", GetType(String)).MaxLength = 50
+        Baraja.Columns.Add("SIGNIFICADO", GetType(String)).MaxLength = 255
+        Baraja.Columns.Add("IMAGEN", GetType(Byte()))
+
+        If Values(3) Then
+            Definiciones = Tablero.GetDataTable(ta, ds, "SELECT ID, ARCANO, SIGNIFICADO FROM [CLUDUS TRIUMPHORUM]")
+            If Definiciones Is Nothing Then Exit Sub
+        End If
+
+        ' ID 0 is the back of the cards; the card images follow in the order of the list.
+        Dim Imagenes As New List(Of Image)
+        Imagenes.Add(IIf(Values(1) Is Nothing, My.Resources.Resources.DEFAULT_, New Bitmap(CStr(Values(1)))))
+        For Each Carta As String In Values(2)
+            Imagenes.Add(New Bitmap(Carta.Substring(Carta.LastIndexOf("=") + 1)))
+        Next
+
+        For ID As Integer = 0 To Imagenes.Count - 1
+            Dim Fila As DataRow = Baraja.NewRow()
+            Fila("ID") = ID
+            Fila("IMAGEN") = ConvertToByteArray(Imagenes(ID))
+            If Definiciones IsNot Nothing Then
+                For Each Definicion As DataRow In Definiciones.Select("ID=" & ID)
+                    Fila("ARCANO") = Definicion("ARCANO")
+                    Fila("SIGNIFICADO") = Definicion("SIGNIFICADO")
+                Next
+            End If
+            Baraja.Rows.Add(Fila)
+        Next
+
+        If Not Tablero.SqlCreateTable(Baraja) OrElse Not Tablero.SqlInsertRows(Baraja, Baraja.Rows) Then Exit Sub
+
+        ' The new deck gets its menu entry the way CargarMenu adds one.
+        Dim MenuElement As ToolStripMenuItem = Tablero.mnuBaraja.DropDownItems.Add(StrConv(Nombre, VbStrConv.ProperCase), Tablero.mnuBarajaDali.Image)
+        MenuElement.CheckOnClick = True
+        MenuElement.Tag = MenuElement.Text
+        AddHandler MenuElement.Click, AddressOf Tablero.mnuBarajaDefault_Click
+
+        MsgBox(String.Format(My.Resources.Text.IMPORT_SUCCESS, Nombre), MsgBoxStyle.Information, My.Application.Info.Trademark)
+        Me.Close()
+
+    End Sub
+
 End Class

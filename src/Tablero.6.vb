@@ -444,6 +444,52 @@ Partial Public Class Tablero
         CreateFileLTS = True
 
     End Function
+    ''' <summary>
+    ''' Saves the finished reading by the file's extension: .lts through CreateFileLTS, .html as a
+    ''' page and any other name as plain text. Each position 1..n holds what it represents and the
+    ''' card dealt there. On failure the error is shown and logged and False is returned.
+    ''' </summary>
+    Friend Function GuardarTiradaComo(fileName As String) As Boolean
+        Dim Titulo As String = String.Format(My.Resources.Text.READING_FORM_TITLE, TIRADAACTUAL, BARAJAACTUAL)
+        Dim Html As Boolean = (Path.GetExtension(fileName) = ".html")
+        Dim Texto As New StringBuilder
+        Dim H = Function(value As Object) IIf(Html, Net.WebUtility.HtmlEncode(Convert.ToString(value)), Convert.ToString(value))
+
+        Try
+            If Path.GetExtension(fileName) = ".lts" Then Return CreateFileLTS(fileName)
+
+            If Html Then
+                Texto.AppendLine("<html><head><meta charset=""utf-8""><title>" & H(Titulo) & "</title></head><body>")
+                Texto.AppendLine("<h1>" & H(Titulo) & "</h1>")
+            Else
+                Texto.AppendLine(Titulo)
+            End If
+
+            For i As Integer = 1 To ArrayCount(ImgCartas)
+                Dim Representa = H(DBGetColumValue("SELECT REPRESENTA FROM [T" & TIRADAACTUAL & "] WHERE POSICION=" & i, "REPRESENTA"))
+                Dim Explicacion = H(DBGetColumValue("SELECT EXPLICACION FROM [T" & TIRADAACTUAL & "] WHERE POSICION=" & i, "EXPLICACION"))
+                Dim Arcano = H(DBGetColumValue("SELECT ARCANO FROM [C" & BARAJAACTUAL & "] WHERE ID=" & ImgCartas(i - 1).Tag + 1, "ARCANO"))
+                Dim Significado = H(DBGetColumValue("SELECT SIGNIFICADO FROM [C" & BARAJAACTUAL & "] WHERE ID=" & ImgCartas(i - 1).Tag + 1, "SIGNIFICADO"))
+
+                If Html Then
+                    Texto.AppendLine(String.Format("<h2>{0}. {1}</h2><p>{2}</p><h3>{3}</h3><p>{4}</p>", i, Representa, Explicacion, Arcano, Significado))
+                Else
+                    Texto.AppendLine(String.Format("{0}{1}. {2}: {3}{0}   {4}: {5}", vbCrLf, i, Representa, Explicacion, Arcano, Significado))
+                End If
+            Next
+
+            If Html Then Texto.AppendLine("</body></html>")
+
+            My.Computer.FileSystem.WriteAllText(fileName, Texto.ToString, False)
+            Return True
+
+        Catch ex As Exception
+            MsgBox(My.Resources.Text.SAVING_ERROR, MsgBoxStyle.Critical, My.Application.Info.Trademark)
+            ErrorLog(ex)
+            Return False
+        End Try
+    End Function
+
     Private Function StringToBytes(str As String) As Byte()
         If str = "" Then str = Nothing
         Return System.Text.Encoding.UTF8.GetBytes(str)

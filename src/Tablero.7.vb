@@ -230,7 +230,10 @@ Partial Public Class Tablero
         Try
             ' Size, style and unit are kept; only the family changes to the first one in the
             ' private collection.
-            currentfont = New System.Drawing.Font(pfc.Families(0), currentfont.Size, currentfont.Style, currentfont.Unit)
+            Dim newfont As New System.Drawing.Font(pfc.Families(0), currentfont.Size, currentfont.Style, currentfont.Unit)
+            ' A family that cannot be measured (libgdiplus with a private collection) is not applied.
+            newfont.GetHeight()
+            currentfont = newfont
 
         Catch ex As Exception
             ErrorLog(ex)

@@ -107,7 +107,7 @@ Partial Class frmTirada
         Me.pbMonton.BackColor = System.Drawing.Color.Transparent
         resources.ApplyResources(Me.pbMonton, "pbMonton")
         Me.pbMonton.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.pbMonton.DataBindings.Add(New System.Windows.Forms.Binding("Image", Me.CartaBindingSource, "IMAGEN", True))
+        Me.pbMonton.DataBindings.Add(New System.Windows.Forms.Binding("Image", Me.CartaBindingSource, "IMAGEN", True, System.Windows.Forms.DataSourceUpdateMode.OnValidation, My.Resources.Resources.FrontCard))
         Me.pbMonton.ErrorImage = My.Resources.Resources.FrontCard
         Me.pbMonton.Image = My.Resources.Resources.LUDUSTRIUMPHORUMMONTON
         Me.pbMonton.InitialImage = My.Resources.Resources.FrontCard
