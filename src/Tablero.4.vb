@@ -195,7 +195,7 @@ Partial Public Class Tablero
     ''' cleared and repeats become possible. totalNumbersNoRepeat must not exceed maxNumber, or the
     ''' loop below cannot find a free number.
     ''' </summary>
-    Private Function Aleatory(ByVal maxNumber As Integer, ByVal totalNumbersNoRepeat As Integer) As Integer
+    Private Function Aleatory(ByVal maxNumber As Integer, ByVal totalNumbersNoRepeat As Integer, Optional ByVal newRun As Boolean = False) As Integer
         '//////////////////////////////////////////////////////////////////////////////////////////////////////////////
         ' FUNCION PARA DEVOLVER UN NUMERO ALEATORIO PERO QUE NO SALGA REPETIDO
         ' maxNumber             Numero maximo del intervalo
@@ -206,8 +206,9 @@ Partial Public Class Tablero
 
         Dim numero = 0, NumeroRepetido = True, n As Integer
 
-        ' Calling with a different run length restarts the run and resizes the memory.
-        If RepiteHasta <> totalNumbersNoRepeat Then
+        ' The first card of a reading (newRun) or a different run length restarts the run and
+        ' resizes the memory.
+        If newRun OrElse RepiteHasta <> totalNumbersNoRepeat Then
             RepiteHasta = totalNumbersNoRepeat
             PosicionVector = 0
             ReDim NumerosNoRepetir(totalNumbersNoRepeat - 1)
