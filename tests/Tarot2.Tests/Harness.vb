@@ -67,7 +67,7 @@ Public Module Harness
         If _board IsNot Nothing Then
             ' Each test begins on a clear board in run mode, with no reading window open.
             Run(Sub()
-                    For Each reading In OpenForms.OfType(Of frmTirada) : reading.Dispose() : Next
+                    For Each other In OpenForms.Where(Function(f) f IsNot Board) : other.Dispose() : Next
                     Board.mnuTableroEfecto.Checked = False
                     Board.modo = Tablero.Mode.Run
                     Board.BorrarTablero()
