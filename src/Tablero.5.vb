@@ -304,7 +304,7 @@ Partial Public Class Tablero
         Dim PosicionInicialCarta As Integer = 0
         Dim PosicionCartaArray As Integer = -1
 
-        If IsNothing(ImgCartas) Then
+        If ArrayCount(ImgCartas) = 0 Then
             Exit Sub
         End If
 
@@ -348,7 +348,7 @@ Partial Public Class Tablero
         Dim PosicionCartaArray As Integer = -1
         Dim AlturaMaximaCartas As Integer
 
-        If IsNothing(ImgCartas) Then
+        If ArrayCount(ImgCartas) = 0 Then
             Exit Sub
         End If
 

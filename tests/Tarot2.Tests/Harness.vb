@@ -187,7 +187,8 @@ Public Module Harness
     Public Sub Pump(done As Func(Of Boolean), Optional seconds As Integer = 90)
         Dim limit As Date = Date.Now.AddSeconds(seconds)
         Do Until done()
-            If Date.Now > limit Then Throw New TimeoutException("the program did not finish; open: " & String.Join(", ", OpenForms.Select(Function(f) f.Name & " " & f.Text)))
+            If Date.Now > limit Then Throw New TimeoutException("the program did not finish; open: " & String.Join(", ", OpenForms.Select(Function(f) f.Name & " " & f.Text)) & "; answered: " & String.Join(" / ", Dialogs.Skip(Math.Max(0, Dialogs.Count - 3))) & "; left: " & Answers.Count)
+            Answered.RemoveWhere(Function(f) f.IsDisposed OrElse Not f.Visible)
             For Each dialog In OpenForms.Where(Function(f) f.Visible AndAlso Not Answered.Contains(f) AndAlso (f.Modal OrElse f.GetType.Assembly IsNot GetType(Tablero).Assembly))
                 AnswerDialog(dialog)
             Next
