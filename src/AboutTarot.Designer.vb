@@ -82,6 +82,7 @@ Partial Class AboutTarot
         'OKButton
         '
         Me.OKButton.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.OKButton.ForeColor = System.Drawing.Color.OrangeRed
         Me.OKButton.Location = New System.Drawing.Point(160, 190)
         Me.OKButton.Name = "OKButton"
         Me.OKButton.Size = New System.Drawing.Size(80, 26)

@@ -17,6 +17,14 @@ Namespace My
             End Get
         End Property
 
+        ' Mono saves a setting that was read but not changed as an empty value, from which a
+        ' Boolean cannot be read back at the next start: every value is set again before saving.
+        Private Sub MySettings_SettingsSaving(ByVal sender As Object, ByVal e As Global.System.ComponentModel.CancelEventArgs) Handles Me.SettingsSaving
+            For Each value As Global.System.Configuration.SettingsPropertyValue In Me.PropertyValues
+                value.PropertyValue = value.PropertyValue
+            Next
+        End Sub
+
         <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("True")> _
         Public Property SettingEfecto() As Boolean
             Get
