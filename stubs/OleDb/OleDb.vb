@@ -118,31 +118,20 @@ Namespace Global.System.Data.OleDb
             Return New OleDbCommand("", Me)
         End Function
 
-        ' Only OleDbSchemaGuid.Tables; restrictions are catalog, schema, table name, table type
-        ' ("TABLE" or "VIEW"; SQLite's own tables are never listed).
+        ' Only OleDbSchemaGuid.Tables; the fourth restriction is the table type ("TABLE" or
+        ' "VIEW"). SQLite's own tables are never listed.
         Public Function GetOleDbSchemaTable(schema As Guid, restrictions As Object()) As DataTable
             If schema <> OleDbSchemaGuid.Tables Then Throw New NotSupportedException("Only OleDbSchemaGuid.Tables is supported.")
-            Dim tableName As Object = Nothing
-            Dim tableType As String = Nothing
-            If restrictions IsNot Nothing Then
-                If restrictions.Length > 2 Then tableName = restrictions(2)
-                If restrictions.Length > 3 AndAlso restrictions(3) IsNot Nothing Then tableType = restrictions(3).ToString().ToUpperInvariant()
-            End If
-
+            Dim tableType As Object = If(restrictions IsNot Nothing AndAlso restrictions.Length > 3, restrictions(3), Nothing)
             Dim result As New DataTable("Tables")
-            result.Columns.Add("TABLE_CATALOG", GetType(String))
-            result.Columns.Add("TABLE_SCHEMA", GetType(String))
             result.Columns.Add("TABLE_NAME", GetType(String))
             result.Columns.Add("TABLE_TYPE", GetType(String))
-
             Using cmd As New SqliteCommand("SELECT name, upper(type) FROM sqlite_master WHERE type IN ('table', 'view') AND name NOT LIKE 'sqlite\_%' ESCAPE '\' ORDER BY name", Inner)
                 Using reader As SqliteDataReader = cmd.ExecuteReader()
                     While reader.Read()
-                        Dim name As String = reader.GetString(0)
-                        Dim type As String = reader.GetString(1)
-                        If tableType IsNot Nothing AndAlso tableType <> type Then Continue While
-                        If tableName IsNot Nothing AndAlso Not String.Equals(tableName.ToString(), name, StringComparison.OrdinalIgnoreCase) Then Continue While
-                        result.Rows.Add(DBNull.Value, DBNull.Value, name, type)
+                        If tableType Is Nothing OrElse String.Equals(tableType.ToString, reader.GetString(1), StringComparison.OrdinalIgnoreCase) Then
+                            result.Rows.Add(reader.GetString(0), reader.GetString(1))
+                        End If
                     End While
                 End Using
             End Using
@@ -493,8 +482,8 @@ Namespace Global.System.Data.OleDb
     Friend NotInheritable Class JetSql
 
         ' ? outside literals and -- comments becomes @p0, @p1...; [name] becomes "name"; "text"
-        ' becomes 'text'; in CREATE TABLE the Jet types AUTOINCREMENT and COUNTER become INTEGER,
-        ' so that with PRIMARY KEY the column numbers itself.
+        ' becomes 'text'; in CREATE TABLE the Jet type AUTOINCREMENT becomes INTEGER, so that with
+        ' PRIMARY KEY the column numbers itself.
         Public Shared Function ToSqlite(sql As String, ByRef placeholders As Integer) As String
             Dim result As New StringBuilder()
             Dim isCreate As Boolean = sql.TrimStart().StartsWith("CREATE", StringComparison.OrdinalIgnoreCase)
@@ -533,18 +522,8 @@ Namespace Global.System.Data.OleDb
                     End While
                     Dim word As String = sql.Substring(start, i - start)
                     Dim upper As String = word.ToUpperInvariant()
-                    If isCreate AndAlso (upper = "AUTOINCREMENT" OrElse upper = "COUNTER") AndAlso
-                       previous = "name" AndAlso (beforePrevious = "(" OrElse beforePrevious = ",") Then
+                    If isCreate AndAlso upper = "AUTOINCREMENT" AndAlso previous = "name" AndAlso (beforePrevious = "(" OrElse beforePrevious = ",") Then
                         result.Append("INTEGER")
-                        ' A seed and step, AUTOINCREMENT(1,1), would stop INTEGER being the row id.
-                        Dim j As Integer = i
-                        While j < sql.Length AndAlso Char.IsWhiteSpace(sql(j))
-                            j += 1
-                        End While
-                        If j < sql.Length AndAlso sql(j) = "("c Then
-                            Dim close As Integer = sql.IndexOf(")"c, j)
-                            If close > 0 Then i = close + 1
-                        End If
                         token = "type"
                     Else
                         result.Append(word)
