@@ -65,6 +65,12 @@ Public Class DeckTests
         Dim copied = Board.GetDataTable(Nothing, Nothing, "SELECT ARCANO FROM [CLUDUS TRIUMPHORUM] WHERE ID=" & (number + 1)).Rows(0)(0)
         Assert.Equal(copied, RevealTests.Reading(Function(f) f.lblArcano.Text))
         Assert.False(RevealTests.Reading(Function(f) f.txtSignificado.ReadOnly))
+        Run(Sub()
+                Dim reading = OpenForms.OfType(Of frmTirada).Single
+                reading.txtSignificado.Text = "Mi significado"
+                reading.btnSaveCarta.PerformClick()
+            End Sub)
+        Assert.Equal("Mi significado", Board.GetDataTable(Nothing, Nothing, "SELECT SIGNIFICADO FROM [CMI BARAJA] WHERE ID=" & (number + 1)).Rows(0)(0))
         Click(Board.mnuBarajaDefault)
     End Sub
 
