@@ -10,8 +10,15 @@ Public Class LanguageTests
         For Each item In {Board.EnglishToolStripMenuItem, Board.FrancésToolStripMenuItem, Board.JaponesToolStripMenuItem, Board.EspañolToolStripMenuItem}
             Dim culture As New CultureInfo(item.Text.Substring(item.Text.Length - 6, 5))
             Dim database = If(culture.Name = "es-ES", "TAROT.mdb", "TAROT." & culture.Name & ".mdb")
-            If Not File.Exists(Path.Combine(DataFolder, database)) Then Seed(Path.GetFileNameWithoutExtension(database))
-            Click(item)
+            ' English is fetched from the download stand-in; the others are there already.
+            Dim download As Object() = {}
+            If culture.Name = "en-US" Then
+                If File.Exists(Path.Combine(DataFolder, database)) Then File.Delete(Path.Combine(DataFolder, database))
+                download = {"Yes", "OK"}
+            ElseIf Not File.Exists(Path.Combine(DataFolder, database)) Then
+                Seed(Path.GetFileNameWithoutExtension(database))
+            End If
+            Click(item, download)
             Assert.Equal(New ComponentResourceManager(GetType(Tablero)).GetString("mnuTarotAbrir.Text", culture), Ui(Function() Board.mnuTarotAbrir.Text))
             Assert.Contains(database, Language.LastConnectionString)
             Assert.Equal(culture.Name, Tarot_2.My.MySettings.Default.SettingIdioma)
