@@ -172,6 +172,18 @@ Public Module Harness
         Click(item)
     End Sub
 
+    ''' <summary>Deals Cruz Celta and turns all its cards over, the reading window off.</summary>
+    Public Function FinishedReading() As PictureBox()
+        Start()
+        Run(Sub() Board.mnuTableroIntepretacion.Checked = False)
+        Deal(Board.mnuTiradaCruzCelta)
+        Dim dealt = Cards()
+        For Each card In dealt
+            ClickOn(dealt(0), MouseButtons.Left)
+        Next
+        Return dealt
+    End Function
+
     Public Function OpenForms() As List(Of Form)
         Try
             Return Application.OpenForms.Cast(Of Form).ToList

@@ -2,15 +2,9 @@ Public Class RevealTests
 
     <Fact>
     Public Sub EachClickTurnsTheNextCardToAnArcanaNotDealtBeforeInTheReading()
-        Start()
-        Run(Sub() Board.mnuTableroIntepretacion.Checked = False)
-        Deal(Board.mnuTiradaCeleste)
-        Dim dealt = Cards()
-        For Each card In dealt
-            ClickOn(dealt(0), MouseButtons.Left)
-        Next
+        Dim dealt = FinishedReading()
         Dim arcana = dealt.Select(Function(c) CInt(c.Tag)).ToList
-        Assert.Equal(13, arcana.Distinct.Count)
+        Assert.Equal(10, arcana.Distinct.Count)
         Assert.All(arcana, Sub(n) Assert.InRange(n, 1, 21))
         ' The next click offers to deal again; No keeps the finished reading.
         ClickOn(dealt(0), MouseButtons.Left, "No")

@@ -3,18 +3,6 @@ Imports System.IO
 ''' <summary>Saving a finished reading to a file and sharing it.</summary>
 Public Class SaveTests
 
-    ''' <summary>Deals Cruz Celta and turns all its cards over.</summary>
-    Public Shared Function FinishedReading() As PictureBox()
-        Start()
-        Run(Sub() Board.mnuTableroIntepretacion.Checked = False)
-        Deal(Board.mnuTiradaCruzCelta)
-        Dim dealt = Cards()
-        For Each card In dealt
-            ClickOn(dealt(0), MouseButtons.Left)
-        Next
-        Return dealt
-    End Function
-
     ''' <summary>What each position of the reading holds: its title and its card's name.</summary>
     Private Shared Function Expected(dealt As PictureBox()) As List(Of String)
         Dim positions = Board.GetDataTable(Nothing, Nothing, "SELECT REPRESENTA FROM [TCRUZ CELTA] ORDER BY POSICION").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)))
