@@ -21,11 +21,7 @@ Namespace My
 
     Partial Friend Class MyApplication
 
-        Public Shadows ReadOnly Property Deployment As System.Deployment.Application.ApplicationDeployment
-            Get
-                Throw New InvalidOperationException("The application is not network-deployed.")
-            End Get
-        End Property
+        Public Shadows ReadOnly Property Deployment As New System.Deployment.Application.ApplicationDeployment
 
     End Class
 

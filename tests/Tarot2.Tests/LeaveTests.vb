@@ -9,10 +9,11 @@ Public Class LeaveTests
     ''' <summary>Runs a method of this class in a child process; returns its output.</summary>
     Private Shared Function InChild(method As String, ByRef exitCode As Integer) As String
         Dim program = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Tarot2.Tests.exe")
-        Dim info As New ProcessStartInfo("mono", """" & program & """ LeaveTests " & method) With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Dim info As New ProcessStartInfo("mono", """" & program & """ LeaveTests " & method) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
         ' The program declares its own Process (stubs/Mono), so the framework's is reached by name.
         Dim child As Object = GetType(ProcessStartInfo).Assembly.GetType("System.Diagnostics.Process").GetMethod("Start", {GetType(ProcessStartInfo)}).Invoke(Nothing, {info})
-        Dim output As String = child.StandardOutput.ReadToEnd
+        Dim errors = child.StandardError.ReadToEndAsync
+        Dim output As String = child.StandardOutput.ReadToEnd & errors.Result
         child.WaitForExit()
         exitCode = child.ExitCode
         Return output
@@ -22,7 +23,7 @@ Public Class LeaveTests
     Public Sub SalirAsksWhenUnfinishedAndClosingSavesSettingsBacksUpAndSendsTheLog()
         Dim exitCode As Integer
         Dim output = InChild("Leave", exitCode)
-        Assert.Equal(0, exitCode)
+        Assert.True(exitCode = 0, output)
         Assert.Contains(Tarot_2.My.Resources.Text.EXIT_DESIGN_NOT_SAVED, output)
         Assert.Contains(String.Format(Tarot_2.My.Resources.Text.EXIT_SET_NOT_END, "CELESTE"), output)
         Assert.DoesNotContain("still running", output)
@@ -56,7 +57,12 @@ Public Class LeaveTests
         Click(Board.mnuTarotSalir, "No")
         Console.WriteLine("asked: " & LastDialog)
         Console.WriteLine("folder: " & DataFolder)
-        Click(Board.mnuTarotSalir, "Yes")
+        ' Closing ends the process (End) while this thread may still be reading the forms.
+        Try
+            Click(Board.mnuTarotSalir, "Yes")
+        Catch ex As Exception
+            Threading.Thread.Sleep(30000)
+        End Try
         Console.WriteLine("still running")
     End Sub
 
