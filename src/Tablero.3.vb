@@ -289,7 +289,7 @@ Private Sub pbMonton_MouseUp(ByVal sender As System.Object, ByVal e As System.Wi
                 posicion = 0
                 Exit Sub
             Else
-                Dim carta_elegida As Integer = Aleatory(NUMEROTOTALDECARTAS - 1, NUMERODECARTASENLATIRADA, posicion = 0)
+                Dim carta_elegida As Integer = Aleatory(NUMEROTOTALDECARTAS, NUMERODECARTASENLATIRADA, posicion = 0) - 1
                 ImgCartas(posicion).Tag = carta_elegida                 'ESTADO DE LA CARTA (MOSTRAR NUMERO DE CARTA)
                 ImgCartas(posicion).Image = GetImageCard(BARAJAACTUAL, ImgCartas(posicion))           'CONVERTIRLA AL ALEATORIO
                 ImgCartas(posicion).Refresh()                  'REFRESCAR LA IMAGEN

@@ -154,7 +154,7 @@ Partial Public Class Tablero
 
 
 
-                mi.Text = FD.FileName.ToLower
+                mi.Text = FD.FileName
                 ' The item key comes from the file name, so choosing the same file name again
                 ' reuses its entry instead of adding another.
                 mi.Name = "mnuFondoTablero" & Path.GetFileName(mi.Text)

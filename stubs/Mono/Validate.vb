@@ -1,7 +1,9 @@
 ' Stand-in for Form.Validate on frmTirada under Mono, whose ContainerControl.Validate is not
 ' implemented (it only writes a warning), and whose boxes, once their data source is replaced,
 ' no longer write their text back when validated: the save buttons call Me.Validate() so that the
-' text being edited reaches its row before Update.
+' text being edited reaches its row before Update. Mono's BindingNavigator also moves without
+' validating first (.NET's validates the active control), so each navigator's buttons validate
+' here: these handlers are attached with the buttons, before the navigators attach their own.
 
 Partial Public Class frmTirada
 
@@ -16,5 +18,9 @@ Partial Public Class frmTirada
         Next
         Return True
     End Function
+
+    Private Sub Navigator_Moving(sender As Object, e As EventArgs) Handles BindingNavigatorMoveFirstItem.Click, BindingNavigatorMovePreviousItem.Click, BindingNavigatorMoveNextItem.Click, BindingNavigatorMoveLastItem.Click, ToolStripButton1.Click, ToolStripButton2.Click, ToolStripButton3.Click, ToolStripButton4.Click
+        Validate()
+    End Sub
 
 End Class

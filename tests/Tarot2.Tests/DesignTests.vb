@@ -46,6 +46,8 @@ Public Class DesignTests
         Dim define As Action(Of Form) = Sub(reading)
                                             Dim f = CType(reading, frmTirada)
                                             f.txtExplicacion.Text = "El comienzo"
+                                            f.BindingNavigatorMoveNextItem.PerformClick()
+                                            f.txtExplicacion.Text = "El final"
                                             f.btnSaveTirada.PerformClick()
                                             f.Close()
                                         End Sub
@@ -53,7 +55,7 @@ Public Class DesignTests
         Assert.Contains(String.Format(Tarot_2.My.Resources.Text.SAVE_DESING_SUCCESS, "PRUEBA NUEVA"), LastDialog)
         Dim table = Board.GetDataTable(Nothing, Nothing, "SELECT * FROM [TPRUEBA NUEVA] ORDER BY POSICION")
         Assert.Equal({placed(0).Location.X, placed(1).Location.X}, table.Rows.Cast(Of DataRow).Select(Function(r) CInt(r("X"))))
-        Assert.Equal("El comienzo", table.Rows(0)("EXPLICACION"))
+        Assert.Equal({"El comienzo", "El final"}, table.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("EXPLICACION"))))
         Assert.Contains("Prueba Nueva", Ui(Function() Board.mnuTirada.DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text).ToList))
         Assert.Empty(Cards)
         ' The same name again is refused.

@@ -71,8 +71,6 @@ Public Class SaveTests
         Dim dealt = FinishedReading()
         Dim mailbox = Path.Combine(Standins, "mail", "new")
         Dim before = If(Directory.Exists(mailbox), Directory.GetFiles(mailbox).Length, 0)
-        ' The SMTP stand-in's certificate is self-signed.
-        Net.ServicePointManager.ServerCertificateValidationCallback = Function() True
         Click(Board.SendEmailToolStripMenuItem, "text:consultante@example.com")
         Pump(Function() Directory.Exists(mailbox) AndAlso Directory.GetFiles(mailbox).Length > before, 30)
         Dim mail = File.ReadAllText(Directory.GetFiles(mailbox).OrderBy(Function(f) File.GetLastWriteTime(f)).Last)

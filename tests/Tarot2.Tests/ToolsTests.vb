@@ -45,20 +45,23 @@ Public Class ToolsTests
     <Fact>
     Public Sub FondoSetsABackgroundKeepsTheRecentOnesAndTheFirstEntryRestoresTheDefault()
         Start()
-        ' The menu keeps the file name in lower case, so the files are named so.
-        Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath, "fondos-" & Guid.NewGuid.ToString("n"))).FullName
+        Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath, "Fondos-" & Guid.NewGuid.ToString("n"))).FullName
         For i = 1 To 7
             Using picture As New Bitmap(40, 40, PixelFormat.Format32bppArgb)
                 Using paint = Graphics.FromImage(picture) : paint.Clear(Color.FromArgb(255, 20 * i, 0, 0)) : End Using
-                picture.Save(Path.Combine(folder, "fondo" & i & ".png"), ImageFormat.Png)
+                picture.Save(Path.Combine(folder, "Fondo" & i & ".png"), ImageFormat.Png)
             End Using
-            Click(Board.mnuTableroFondo, "text:" & Path.Combine(folder, "fondo" & i & ".png"))
+            Click(Board.mnuTableroFondo, "text:" & Path.Combine(folder, "Fondo" & i & ".png"))
         Next
         Assert.Equal(Color.FromArgb(255, 140, 0, 0), Ui(Function() CType(Board.BackgroundImage, Bitmap).GetPixel(1, 1)))
-        Assert.Equal(Path.Combine(folder, "fondo7.png"), Tarot_2.My.MySettings.Default.SettingFondo)
+        Assert.Equal(Path.Combine(folder, "Fondo7.png"), Tarot_2.My.MySettings.Default.SettingFondo)
         Dim entries = Ui(Function() Board.mnuTableroFondo.DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text).ToList)
         Assert.Equal(6, entries.Count)
-        Assert.Equal(Path.Combine(folder, "fondo3.png"), entries(1))
+        Assert.Equal(Path.Combine(folder, "Fondo3.png"), entries(1))
+        ' A recent entry is chosen again.
+        Click(Ui(Function() Board.mnuTableroFondo.DropDownItems(1)))
+        Assert.Equal(Color.FromArgb(255, 60, 0, 0), Ui(Function() CType(Board.BackgroundImage, Bitmap).GetPixel(1, 1)))
+        Assert.Equal(entries(1), Tarot_2.My.MySettings.Default.SettingFondo)
         Click(Board.mnuFondoEstablecer)
         Assert.Equal(Color.FromArgb(255, 16, 32, 42), Ui(Function() CType(Board.BackgroundImage, Bitmap).GetPixel(1, 1)))
         Assert.True(Ui(Function() Board.mnuFondoEstablecer.Checked))
