@@ -185,6 +185,7 @@ Private Sub Tablero_Load(ByVal sender As System.Object, ByVal e As System.EventA
             Dim mnuItemX As ToolStripMenuItem
 
             mnuItemX = mnuTableroFondo.DropDownItems.Add(My.Settings.SettingFondo)
+            mnuItemX.Name = "mnuFondoTablero" & System.IO.Path.GetFileName(mnuItemX.Text)
 
             AddHandler mnuItemX.Click, AddressOf mnuFondoRestablecer_Click
             mnuItemX.Checked = True

@@ -34,6 +34,7 @@ Public Class LeaveTests
         Dim restarted = InChild("Restart", exitCode)
         Assert.Contains("deck: DALI True, log: True", restarted)
         Assert.Contains("Guardada", restarted)
+        Assert.Contains("saved background: 1 entry, chosen True", restarted)
     End Sub
 
     Public Sub Leave()
@@ -50,6 +51,8 @@ Public Class LeaveTests
         Click(Board.mnuTiradaCeleste, "Yes")
         ClickOn(Cards()(0), MouseButtons.Left)
         Click(Board.mnuBarajaDali)
+        Call New Bitmap(8, 8).Save(Path.Combine(DataFolder, "Azul.png"))
+        Click(Board.mnuTableroFondo, "text:" & Path.Combine(DataFolder, "Azul.png"))
         Run(Sub()
                 Board.mnuSendLog.Checked = True
                 Board.ErrorLog(New Exception("prueba de registro"))
@@ -70,6 +73,10 @@ Public Class LeaveTests
         Start()
         Console.WriteLine("deck: {0} {1}, log: {2}, spreads: {3}", Board.BARAJAACTUAL, Ui(Function() Board.mnuBarajaDali.Checked), Ui(Function() Board.mnuSendLog.Checked),
                           String.Join(", ", Ui(Function() Board.mnuTirada.DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text).ToList)))
+        ' Picking the saved background again reuses the entry that the board's load added.
+        Click(Board.mnuTableroFondo, "text:" & Path.Combine(DataFolder, "Azul.png"))
+        Dim entries = Ui(Function() Board.mnuTableroFondo.DropDownItems.Cast(Of ToolStripMenuItem).Where(Function(i) i.Text = Path.Combine(DataFolder, "Azul.png")).ToList)
+        Console.WriteLine("saved background: {0} entry, chosen {1}", entries.Count, Ui(Function() entries(0).Checked))
     End Sub
 
 End Class
