@@ -65,11 +65,9 @@ Public Module Harness
     ''' </summary>
     Public Sub Start(ParamArray answersAtStart() As Object)
         If _board IsNot Nothing Then
-            ' Each test begins on a clear board in run mode, with no reading window open nor one
-            ' kept hidden by an earlier test (a closed frmTirada keeps its Saved).
+            ' Each test begins on a clear board in run mode, with no reading window open.
             Run(Sub()
                     For Each other In OpenForms.Where(Function(f) f IsNot Board) : other.Dispose() : Next
-                    Tarot_2.My.MyProject.Forms.frmTirada = Nothing
                     Board.mnuTableroEfecto.Checked = False
                     Board.modo = Tablero.Mode.Run
                     Board.BorrarTablero()
