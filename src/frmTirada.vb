@@ -64,6 +64,8 @@ Public Class frmTirada
 
         ' btnSaveTirada_Click passes this name to Update, so it decides which table gets written.
         Tiradadt.TableName = Tablero.TIRADAACTUAL 'SET A DT TABLENAME VALUE FOR USE DELOS UPDATE
+        ' A reused window starts on the new spread's first position, which every spread has.
+        Me.TiradaBindingSource.Position = 0
         Me.TiradaBindingSource.DataSource = Tiradadt
 
         If Tablero.modo = Tablero.Mode.Run Then

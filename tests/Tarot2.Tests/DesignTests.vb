@@ -58,9 +58,8 @@ Public Class DesignTests
         Assert.Equal({"El comienzo", "El final"}, table.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("EXPLICACION"))))
         Assert.Contains("Prueba Nueva", Ui(Function() Board.mnuTirada.DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text).ToList))
         Assert.Empty(Cards)
-        ' The same name again is refused. Two cards, as before: under Mono the reused window cannot
-        ' load fewer positions than the one it was left on.
-        Place(2)
+        ' The same name again is refused.
+        Place(1)
         Click(Board.mnuTarotGuardar, "text:prueba nueva", "OK")
         Assert.Contains(String.Format(Tarot_2.My.Resources.Text.SET_ALREADY_EXIST, "PRUEBA NUEVA"), LastDialog)
         ' A second design in the same sitting starts unsaved, so closing its window asks first.
