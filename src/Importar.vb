@@ -34,6 +34,7 @@ Public Class Importar
         ' cancel.
         If numeroArchivos = 0 Then
             Me.Cursor = Cursors.Default
+            OperacionArchivo.Dispose()
             Exit Sub
         End If
 
@@ -41,6 +42,7 @@ Public Class Importar
         For Each sFichero As String In OperacionArchivo.FileNames
             Try
                 imagen = New Bitmap(sFichero)
+                Me.pbBackCard.Image.Dispose()
                 Me.pbBackCard.Image = imagen
                 ' Tag keeps the chosen path, which btnSave stores instead of the image.
                 Me.pbBackCard.Tag = sFichero
@@ -49,6 +51,7 @@ Public Class Importar
                 MsgBox(String.Format(My.Resources.Text.IMPORT_LOAD_IMAGE_ERROR, ""), CType(MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, MsgBoxStyle), My.Application.Info.Trademark)
                 Tablero.ErrorLog(ex)
                 Me.Cursor = Cursors.Default
+                OperacionArchivo.Dispose()
                 Exit Sub
             End Try
         Next
@@ -78,6 +81,7 @@ Public Class Importar
 
         If numeroArchivos = 0 Then
             Me.Cursor = Cursors.Default
+            OperacionArchivo.Dispose()
             Exit Sub
         End If
 
@@ -85,7 +89,7 @@ Public Class Importar
         If numeroArchivos < 22 Then
             Me.Cursor = Cursors.Default
             ' Answering Yes goes on with fewer than 22 cards; only No cancels.
-            If MsgBox(String.Format(My.Resources.Text.IMPORT_IMAGES_MIN, numeroArchivos.ToString()), CType(MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, MsgBoxStyle), My.Application.Info.Trademark) = MsgBoxResult.No Then Exit Sub
+            If MsgBox(String.Format(My.Resources.Text.IMPORT_IMAGES_MIN, numeroArchivos.ToString()), CType(MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, MsgBoxStyle), My.Application.Info.Trademark) = MsgBoxResult.No Then OperacionArchivo.Dispose() : Exit Sub
         End If
 
         ' Elegimos 78 cartas
@@ -93,7 +97,7 @@ Public Class Importar
             Me.Cursor = Cursors.Default
             ' MsgBox with OkOnly returns Ok, which converts to True, so more than 78 files always
             ' ends the handler here.
-            If MsgBox(String.Format(My.Resources.Text.IMPORT_IMAGES_MAX, numeroArchivos.ToString()), CType(MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation, MsgBoxStyle), My.Application.Info.Trademark) Then Exit Sub
+            If MsgBox(String.Format(My.Resources.Text.IMPORT_IMAGES_MAX, numeroArchivos.ToString()), CType(MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation, MsgBoxStyle), My.Application.Info.Trademark) Then OperacionArchivo.Dispose() : Exit Sub
         End If
 
         ' Vaciamos todos los elementos del comboBox
@@ -102,6 +106,7 @@ Public Class Importar
         For Each sFichero As String In OperacionArchivo.FileNames
             Try
                 imagen = New Bitmap(sFichero)
+                Me.pbCard.Image.Dispose()
                 Me.pbCard.Image = imagen
                 ' Each entry is "name =path", e.g. "As.png =C:\Cartas\As.png"; the combo is
                 ' sorted, so entries follow the file name, not the selection order.
@@ -114,6 +119,7 @@ Public Class Importar
                 MsgBox(String.Format(My.Resources.Text.IMPORT_LOAD_IMAGE_ERROR, ""), CType(MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, MsgBoxStyle), My.Application.Info.Trademark)
                 Tablero.ErrorLog(ex)
                 ' A failing file ends the import; entries added before it stay in the list.
+                OperacionArchivo.Dispose()
                 Exit Sub
             End Try
         Next
@@ -129,13 +135,14 @@ Public Class Importar
         Dim sAux As String
 
         sAux = seleccionado.SelectedItem.ToString()
-        ' Keeps the text after the last "=", turning "As.png =C:\Cartas\As.png" into
+        ' Keeps the text after the first " =", turning "As.png =C:\Cartas\As.png" into
         ' "C:\Cartas\As.png".
-        sAux = sAux.Substring(sAux.LastIndexOf("=") + 1)
+        sAux = sAux.Substring(sAux.IndexOf(" =") + 2)
         Me.ToolTip1.SetToolTip(pbCard, sAux)
 
         Try
             imagen = New Bitmap(sAux)
+            Me.pbCard.Image.Dispose()
             Me.pbCard.Image = imagen
         Catch ex As Exception
             MsgBox(String.Format(My.Resources.Text.IMPORT_LOAD_IMAGE_ERROR, ""), CType(MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, MsgBoxStyle), My.Application.Info.Trademark)
@@ -186,12 +193,12 @@ Public Class Importar
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
 
-        ' AndAlso binds tighter than OrElse, so the message shows for an empty name or when either
-        ' picture box has no image.
+        ' AndAlso binds tighter than OrElse, so the message shows for an empty name or when no
+        ' back or no card was chosen (the picture boxes always hold the designer's image).
         If txtBaraja.Text IsNot Nothing AndAlso _
            txtBaraja.Text = "" OrElse _
-           pbCard.Image Is Nothing OrElse _
-           pbBackCard.Image Is Nothing Then
+           cmbCartas.Items.Count = 0 OrElse _
+           pbBackCard.Tag Is Nothing Then
 
             MsgBox(My.Resources.Text.IMPORT_TXT, CType(MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, MsgBoxStyle), My.Application.Info.Trademark)
             Exit Sub
@@ -206,8 +213,8 @@ Public Class Importar
             cards(i) = cmbCartas.Items.Item(i).ToString
         Next i
 
-        ' Positions are fixed: name, back-card path (Nothing if none was chosen), the "name =path"
-        ' entries, then the checkbox state.
+        ' Positions are fixed: name, back-card path, the "name =path" entries, then the checkbox
+        ' state.
         Dim ResultSet As New ArrayList
         ResultSet.Add(txtBaraja.Text)
         ResultSet.Add(pbBackCard.Tag)
@@ -254,7 +261,7 @@ Public Class Importar
         Dim Imagenes As New List(Of Image)
         Imagenes.Add(IIf(Values(1) Is Nothing, My.Resources.Resources.DEFAULT_, New Bitmap(CStr(Values(1)))))
         For Each Carta As String In Values(2)
-            Imagenes.Add(New Bitmap(Carta.Substring(Carta.LastIndexOf("=") + 1)))
+            Imagenes.Add(New Bitmap(Carta.Substring(Carta.IndexOf(" =") + 2)))
         Next
 
         For ID As Integer = 0 To Imagenes.Count - 1

@@ -88,7 +88,7 @@ Module Language
         If TypeOf ItemsLanguage Is ToolStripMenuItem Then
 
             Dim mnuStrLang = CType(ItemsLanguage, ToolStripMenuItem)
-            For Each ncItem As ToolStripMenuItem In mnuStrLang.DropDownItems
+            For Each ncItem In mnuStrLang.DropDownItems
                 If TypeOf (ncItem) Is ToolStripMenuItem Then
                     GetCulturesFromMenu.Add(ncItem.Text.Substring(ncItem.Text.Length - 6, 5))
                 End If

@@ -111,13 +111,13 @@ Public Class Publish
 
                 If chkNoLogin.Checked Then
 
-                    ' The last argument is the connection timeout in milliseconds; True shows the
-                    ' progress dialog.
-                    .Network.UploadFile(archivo, webDir.AbsoluteUri & "/" & nombre, "", "", True, 100)
+                    ' The last argument is the connection timeout in milliseconds (100 seconds); True
+                    ' shows the progress dialog.
+                    .Network.UploadFile(archivo, webDir.AbsoluteUri & "/" & nombre, "", "", True, 100000)
 
                 Else
 
-                    .Network.UploadFile(archivo, webDir.AbsoluteUri & "/" & nombre, txtUserName.Text, txtPassword.Text, True, 100)
+                    .Network.UploadFile(archivo, webDir.AbsoluteUri & "/" & nombre, txtUserName.Text, txtPassword.Text, True, 100000)
 
                 End If
 

@@ -217,7 +217,7 @@ Partial Public Class Tablero
                     ' flushed and the file is released.
                     .DefaultFileLogWriter.Close()
 
-                    My.Computer.Network.UploadFile(src, "ftp://ftp.logs.example/software/logs/" + appName + ".log", "<FTP_USER>", "<FTP_PASSWORD>")
+                    My.Computer.Network.UploadFile(src, "ftp://ftp.logs.example/software/logs/" + appName + ".log", My.Settings.SettingLogUser, My.Settings.SettingLogPassword)
 
                 End With
 

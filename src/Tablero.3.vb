@@ -111,6 +111,8 @@ Private Sub Tablero_Load(ByVal sender As System.Object, ByVal e As System.EventA
 
             .Reload()                                       'LEER LOS SETTINGS (POR SI UNO HA MODIFICO EL XML EN EL PROGRAMA ESTEA)
 
+            If My.Settings.SettingIdioma = "" Then My.Settings.SettingIdioma = "es-ES"      'SI ES LA PRIMERA VEZ AL SER VACIO ASIGNAMOS español
+
             For Each ite As ToolStripMenuItem In mnuIdioma.DropDownItems
                 If ite.Text.Contains(.SettingIdioma) Then
                     ite.CheckState = CheckState.Checked
@@ -127,8 +129,6 @@ Private Sub Tablero_Load(ByVal sender As System.Object, ByVal e As System.EventA
             BARAJAACTUAL = .SettingBaraja                           'ASIGNAR LA BARAJA A MANEJAR
 
             mnuSendLog.Checked = .SettingSendLog                    'ENVIAR EL LOG?
-
-            If My.Settings.SettingIdioma = "" Then My.Settings.SettingIdioma = "es-ES"      'SI ES LA PRIMERA VEZ AL SER VACIO ASIGNAMOS español
 
         End With
 
@@ -400,15 +400,17 @@ End Sub
 Private Sub pbMonton_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles pbMonton.Paint
 
     'PINTAR LINEAS DEL MONTON
+    If mnuTableroNumero.CheckState = CheckState.Unchecked And modo = Mode.Run Then Exit Sub
+
     Dim lapiz As New Pen(Brushes.DarkBlue, 4)
     Dim brocha As New SolidBrush(Color.DarkMagenta)
+    Dim fuente As New Font("Papyrus", 24)
     Dim posicion_a_pintar As String = posicion + 1
-
-    If mnuTableroNumero.CheckState = CheckState.Unchecked And modo = Mode.Run Then Exit Sub
 
     'establecer valores
     With e.Graphics
         If sender.Name = "pbMonton" Then                        'SI ES EL MONTON PINTARLO EN ROJO
+            lapiz.Dispose()
             lapiz = New Pen(Color.Red, 4)
             brocha.Color = Color.Red
             If modo = Mode.Run Then                             'SI ESTA EN MODO RUN PONER EL MONTON INVISIBLE
@@ -420,12 +422,13 @@ Private Sub pbMonton_Paint(ByVal sender As System.Object, ByVal e As System.Wind
             posicion_a_pintar = sender.Name
         End If
         'pintar el número
-        .DrawString(posicion_a_pintar, New Font("Papyrus", 24), brocha, (pbMonton.Width / 2) - (16 * posicion_a_pintar.Length), (pbMonton.Height / 2) - 24)    'ESCRIBIR EL NUMERO EN GRANDE
+        .DrawString(posicion_a_pintar, fuente, brocha, (pbMonton.Width / 2) - (16 * posicion_a_pintar.Length), (pbMonton.Height / 2) - 24)    'ESCRIBIR EL NUMERO EN GRANDE
         .DrawRectangle(lapiz, New Rectangle(0, 0, pbMonton.Width, pbMonton.Height))
     End With
 
     lapiz.Dispose()
     brocha.Dispose()
+    fuente.Dispose()
 End Sub
 Private Function ArrayCount(ByVal MyArray() As Object) As Integer
     Try

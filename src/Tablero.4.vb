@@ -312,8 +312,8 @@ Partial Public Class Tablero
     ''' <summary>
     ''' Maps a .NET type to an Access SQL type by a substring of the type name, so the test order
     ''' matters: "DateTime" matches "Date" before "Time", and "UInt16" matches "Int16". Example:
-    ''' String with size 50 gives "TEXT(50)", String with size 1000 gives "MEMO(1000)", and Int32
-    ''' with size -1 gives "INT".
+    ''' String with size 50 gives "TEXT(50)", String with size 1000 gives "MEMO", which takes no
+    ''' size, and Int32 with size -1 gives "INT".
     ''' </summary>
     Private Function TypeToText(ByVal eltipo As Type, Optional ByVal size As Integer = -1) As String
         Dim str As String = eltipo.Name
@@ -348,7 +348,7 @@ Partial Public Class Tablero
         End If
 
         ' AÑADE EL TAMAÑO DEL CAMPO
-        If size <> -1 Then
+        If size <> -1 AndAlso str <> "MEMO" Then
             str = str & "(" & size.ToString & ")"
         End If
 

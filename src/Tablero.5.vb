@@ -163,10 +163,10 @@ Partial Public Class Tablero
                     If GuardarTiradaComo(.FileName) Then
                         MsgBox(String.Format(My.Resources.Text.SAVE_RUN_SUCCESS, TIRADAACTUAL, .FileName), MsgBoxStyle.Information, My.Application.Info.Trademark)
 
-                        ' String.Contains compares case-sensitively and ignores Option Compare
-                        ' Text. Any saved file whose name lacks ".lts" in lower case is opened
-                        ' with its associated program.
-                        If Not .FileName.Contains(".lts") Then
+                        ' String.Contains ignores Option Compare Text, so the name is lowered
+                        ' first. Any saved file whose name lacks ".lts" is opened with its
+                        ' associated program.
+                        If Not .FileName.ToLower.Contains(".lts") Then
                             Process.Start(.FileName)
                         End If
                     End If
@@ -242,7 +242,7 @@ Partial Public Class Tablero
                 incE = 2 * dX
                 incNE = 2 * (dX - dY)
 
-                While y < y1 - 1
+                While (y1 - y) * Math.Sign(sy) > 1
                     y = y + sy
                     If err < 0 Then
                         err = err + incE

@@ -149,6 +149,7 @@ Partial Public Class Tablero
         If FD.ShowDialog = DialogResult.OK Then
 
             Me.BackgroundImage = New Bitmap(FD.FileName)
+            If Err.Number <> 0 Then MsgBox(My.Resources.Text.IMPORT_LOAD_IMAGE_ERROR, MsgBoxStyle.Critical, My.Application.Info.Trademark) : Exit Sub
 
             With Me.mnuTableroFondo
 
@@ -156,7 +157,7 @@ Partial Public Class Tablero
 
                 mi.Text = FD.FileName
                 ' The item key comes from the file name, so choosing the same file name again
-                ' reuses its entry instead of adding another.
+                ' reuses its entry, with the path just chosen, instead of adding another.
                 mi.Name = "mnuFondoTablero" & Path.GetFileName(mi.Text)
 
                 index = .DropDownItems.IndexOfKey(mi.Name)
@@ -168,6 +169,7 @@ Partial Public Class Tablero
 
                 Else
                     mi = .DropDownItems(index)
+                    mi.Text = FD.FileName
                 End If
 
 
@@ -283,6 +285,7 @@ Partial Public Class Tablero
         Dim rz As Byte()
         Imagen = New Bitmap(hi, New Size(width, height))
         rz = Importar.ConvertToByteArray(Imagen)
+        Imagen.Dispose()
 
 
         Return rz
@@ -490,9 +493,9 @@ Partial Public Class Tablero
         End Try
     End Function
 
-    Private Function StringToBytes(str As String) As Byte()
-        If str = "" Then str = Nothing
-        Return System.Text.Encoding.UTF8.GetBytes(str)
+    Private Function StringToBytes(str As Object) As Byte()
+        If str Is Nothing OrElse IsDBNull(str) Then str = ""
+        Return System.Text.Encoding.UTF8.GetBytes(CStr(str))
     End Function
 
     Function ProcessDataLts(buffer As String, xByte As Byte()) As Boolean
@@ -543,7 +546,7 @@ Partial Public Class Tablero
 
         filecontent = Nothing
         ' Start Reading the file
-        While fs.Read(filedata, 0, filedata.Length) >= 0
+        While fs.Read(filedata, 0, filedata.Length) > 0
 
             filecontent &= System.Text.Encoding.UTF8.GetString(filedata)
 
@@ -566,15 +569,16 @@ Partial Public Class Tablero
             End If
 
         End While
+        fs.Close()
 
         ' Drops the closing ESC pair so only card fields remain to be split.
         filecontent = filecontent.Remove(filecontent.IndexOf(ChrW(27)))
 
-        If IsDataLTF(filecontent, data, xCard) Then
+        While IsDataLTF(filecontent, data, xCard)
             ProcessDataLts(data, xCard)
             data = Nothing
             xCard = Nothing
-        End If
+        End While
 
 
         If filecontent.Length > 0 Then

@@ -96,7 +96,7 @@ Partial Public Class Tablero
                 With Smtp
                     ' Create network credentials to access your gmail server.
                     .UseDefaultCredentials = False
-                    .Credentials = New System.Net.NetworkCredential("sender@mail.example", "YOUR_SMTP_PASSWORD")
+                    .Credentials = New System.Net.NetworkCredential("sender@mail.example", My.Settings.SettingSmtpPassword)
 
                     ' Set GMail server as the SMTP server
                     .Host = "smtp.gmail.com"

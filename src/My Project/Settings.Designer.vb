@@ -182,6 +182,29 @@ Namespace My
             End Get
         End Property
 
+        ' The accounts of the error log's upload and of the e-mail's sender: set in the program's
+        ' .config where it is installed, not in its code.
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("<FTP_USER>")> _
+        Public ReadOnly Property SettingLogUser() As String
+            Get
+                Return CType(Me("SettingLogUser"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("<FTP_PASSWORD>")> _
+        Public ReadOnly Property SettingLogPassword() As String
+            Get
+                Return CType(Me("SettingLogPassword"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("YOUR_SMTP_PASSWORD")> _
+        Public ReadOnly Property SettingSmtpPassword() As String
+            Get
+                Return CType(Me("SettingSmtpPassword"), String)
+            End Get
+        End Property
+
     End Class
 
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _

@@ -77,6 +77,15 @@ Public Class DeckTests
     <Fact>
     Public Sub ImportarAsksForANameAndTwentyTwoCardsAndRefusesANameAlreadyThere()
         Start()
+        ' A new dialog given a name alone, with no back and no cards chosen, refuses it.
+        Run(Sub() Tarot_2.My.MyProject.Forms.Importar = Nothing)
+        Dim nameOnly As Action(Of Form) = Sub(form)
+                                              CType(form, Importar).txtBaraja.Text = "Sola"
+                                              CType(form, Importar).btnSave.PerformClick()
+                                              form.Close()
+                                          End Sub
+        Click(Board.mnuBarajaImportar, nameOnly, "OK")
+        Assert.Contains(Tarot_2.My.Resources.Text.IMPORT_TXT, LastDialog)
         Dim files = Pictures(23)
         Import("", files(0), files.Skip(1).ToArray, "OK")
         Assert.Contains(Tarot_2.My.Resources.Text.IMPORT_TXT, LastDialog)

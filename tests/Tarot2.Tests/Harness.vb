@@ -22,7 +22,7 @@ Public Module Harness
         "CREATE TABLE [TMI TIRADA] (POSICION INT NOT NULL PRIMARY KEY, REPRESENTA TEXT(50), EXPLICACION TEXT(255), Y SMALLINT, X SMALLINT);" & vbLf &
         "INSERT INTO [TMI TIRADA] (POSICION, REPRESENTA, EXPLICACION, Y, X) VALUES (1, 'Pasado', 'Lo que fue', 200, 100);" & vbLf &
         "INSERT INTO [TMI TIRADA] (POSICION, REPRESENTA, EXPLICACION, Y, X) VALUES (2, 'Presente', 'Lo que es', 200, 300);" & vbLf &
-        "INSERT INTO [TMI TIRADA] (POSICION, REPRESENTA, EXPLICACION, Y, X) VALUES (3, 'Futuro', 'Lo que sera', 200, 500);" & vbLf
+        "INSERT INTO [TMI TIRADA] (POSICION, REPRESENTA, EXPLICACION, Y, X) VALUES (3, 'Futuro', '', 200, 500);" & vbLf
 
     Public ReadOnly Property Board As Tablero
         Get
@@ -172,11 +172,11 @@ Public Module Harness
         Click(item)
     End Sub
 
-    ''' <summary>Deals Cruz Celta and turns all its cards over, the reading window off.</summary>
-    Public Function FinishedReading() As PictureBox()
+    ''' <summary>Deals Cruz Celta, or the spread given, and turns all its cards over, the reading window off.</summary>
+    Public Function FinishedReading(Optional spread As ToolStripMenuItem = Nothing) As PictureBox()
         Start()
         Run(Sub() Board.mnuTableroIntepretacion.Checked = False)
-        Deal(Board.mnuTiradaCruzCelta)
+        Deal(If(spread, Board.mnuTiradaCruzCelta))
         Dim dealt = Cards()
         For Each card In dealt
             ClickOn(dealt(0), MouseButtons.Left)

@@ -1,6 +1,6 @@
 Public Class ReadingWindowTests
 
-    Private Shared Function OwnSpreadItem() As ToolStripMenuItem
+    Friend Shared Function OwnSpreadItem() As ToolStripMenuItem
         Return Ui(Function() Board.mnuTirada.DropDownItems.OfType(Of ToolStripMenuItem).Single(Function(i) i.Text = "Mi Tirada"))
     End Function
 

@@ -35,7 +35,7 @@ Public Class RulesTests
     Public Sub TypeToTextGivesTheJetTypeOfAColumn()
         Start()
         Dim jet = Function(type As Type, size As Integer) CStr(CallPrivate("TypeToText", type, size))
-        Assert.Equal({"TEXT(50)", "MEMO(1000)", "INT", "SMALLINT", "OLEOBJECT", "DATE", "BOOLEAN"},
+        Assert.Equal({"TEXT(50)", "MEMO", "INT", "SMALLINT", "OLEOBJECT", "DATE", "BOOLEAN"},
                      {jet(GetType(String), 50), jet(GetType(String), 1000), jet(GetType(Integer), -1), jet(GetType(Short), -1), jet(GetType(Byte()), -1), jet(GetType(Date), -1), jet(GetType(Boolean), -1)})
     End Sub
 

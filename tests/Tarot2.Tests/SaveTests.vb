@@ -44,6 +44,10 @@ Public Class SaveTests
         Assert.Equal(wanted(0), fields(0))
         Assert.Equal(wanted(10), fields(3))
         Assert.Equal(wanted(19), fields(48))
+        ' A position with no explanation (the third of Mi Tirada) is saved too.
+        FinishedReading(ReadingWindowTests.OwnSpreadItem)
+        Click(Board.mnuTarotGuardar, "text:" & Path.Combine(folder, "propia.lts"), "OK")
+        Assert.Contains(String.Format(Tarot_2.My.Resources.Text.SAVE_RUN_SUCCESS, "Mi Tirada", Path.Combine(folder, "propia.lts")), LastDialog)
     End Sub
 
     <Fact>
