@@ -6,7 +6,6 @@ Imports System.Data.OleDb
 Imports System.Deployment.Application
 Imports System.IO
 Imports System.Resources
-Imports Tarot_2.RotateImg
 Imports System.Drawing.Imaging
 
 Partial Public Class Tablero
@@ -244,7 +243,7 @@ Partial Public Class Tablero
         ' Key Shortcuts Menu options
         ' Interpretation up And down or clic on the menu Interpretación
 
-        If KeyData = 262217 Or item = "mnuTableroIntepretacion" Then
+        If KeyData = (Keys.Alt Or Keys.I) Or item = "mnuTableroIntepretacion" Then
 
             StatusTextSender(String.Format(My.Resources.Text.STATUS_INTERPRETATION_TEXT,
                                           IIf(mnuTableroIntepretacion.CheckState = CheckState.Checked,
@@ -256,7 +255,7 @@ Partial Public Class Tablero
 
             Exit Sub
 
-        ElseIf KeyData = 262222 Or item = "mnuTableroNumero" Then
+        ElseIf KeyData = (Keys.Alt Or Keys.N) Or item = "mnuTableroNumero" Then
 
             StatusTextSender(String.Format(My.Resources.Text.STATUS_CARD_NUMBERS,
                                            IIf(mnuTableroNumero.CheckState = CheckState.Checked,
@@ -268,7 +267,7 @@ Partial Public Class Tablero
             Exit Sub
 
 
-        ElseIf KeyData = 262213 Or item = "mnuTableroEfecto" Then
+        ElseIf KeyData = (Keys.Alt Or Keys.E) Or item = "mnuTableroEfecto" Then
 
             StatusTextSender(String.Format("EFECTO {0}",
                                            IIf(mnuTableroEfecto.CheckState = CheckState.Checked,
