@@ -21,8 +21,8 @@ Module Language
         If Culture = "" Then Culture = LastCulture.ToString
 
         ' Inserts the culture code after the last dot of the default string, never the previous
-        ' result, so calls do not stack. "...\TAROT.mdf;" with "en-US" becomes
-        ' "...\TAROT.en-US.mdf;". For "es-ES" the inserted text is removed, so the default
+        ' result, so calls do not stack. "...\TAROT.mdb;" with "en-US" becomes
+        ' "...\TAROT.en-US.mdb;". For "es-ES" the inserted text is removed, so the default
         ' database is kept.
         LocaleDataBaseName = DefaultConnectionString.Insert(DefaultConnectionString.LastIndexOf(".") + 1, (Culture.ToString & ".").Replace("es-ES.", ""))
 
@@ -36,7 +36,7 @@ Module Language
 
         If IsNothing(connectionString) Then connectionString = LastConnectionString
         ' The name is the text between the first backslash and the next semicolon. For
-        ' "a\TAROT.mdf;b" it is "TAROT.mdf". A string with no semicolon after that point throws.
+        ' "a\TAROT.mdb;b" it is "TAROT.mdb". A string with no semicolon after that point throws.
         GetDataBaseName = connectionString.Substring(connectionString.IndexOf("\") + 1)
         GetDataBaseName = GetDataBaseName.Remove(GetDataBaseName.IndexOf(";"))
 

@@ -412,12 +412,12 @@ Partial Public Class Tablero
     ''' <summary>
     ''' Writes a reading as text. It starts with the header and an ESC (27). Each card then adds
     ''' five base64 fields, each ended by a unit separator (31). Two ESC characters close the file.
-    ''' ReadFileLts and IsDataLTF parse this same layout.
+    ''' ReadFileLts and IsDataLts parse this same layout.
     ''' </summary>
-    Private Function CreateFileLTS(filename As String) As Boolean
+    Private Function CreateFileLts(filename As String) As Boolean
         Dim header As String = "Tarot Ludus Triumphorum File" & ChrW(27)
         Dim itemCount As ULong = 1
-        CreateFileLTS = False
+        CreateFileLts = False
         Try
             itemCount = ArrayCount(ImgCartas)
             ' Spread positions in the T table are 1-based, while ImgCartas is 0-based, so position
@@ -442,13 +442,13 @@ Partial Public Class Tablero
             My.Computer.FileSystem.WriteAllText(filename, header, False)
 
         Finally
-            CreateFileLTS = False
+            CreateFileLts = False
         End Try
-        CreateFileLTS = True
+        CreateFileLts = True
 
     End Function
     ''' <summary>
-    ''' Saves the finished reading by the file's extension: .lts through CreateFileLTS, .html as a
+    ''' Saves the finished reading by the file's extension: .lts through CreateFileLts, .html as a
     ''' page and any other name as plain text. Each position 1..n holds what it represents and the
     ''' card dealt there. On failure the error is shown and logged and False is returned.
     ''' </summary>
@@ -459,7 +459,7 @@ Partial Public Class Tablero
         Dim H = Function(value As Object) IIf(Html, Net.WebUtility.HtmlEncode(Convert.ToString(value)), Convert.ToString(value))
 
         Try
-            If Path.GetExtension(fileName) = ".lts" Then Return CreateFileLTS(fileName)
+            If Path.GetExtension(fileName) = ".lts" Then Return CreateFileLts(fileName)
 
             If Html Then
                 Texto.AppendLine("<html><head><meta charset=""utf-8""><title>" & H(Titulo) & "</title></head><body>")
@@ -515,9 +515,9 @@ Partial Public Class Tablero
     End Function
 
 
-    Private Function IsDataLTF(ByRef buffer As String, ByRef xData As String, ByRef xDataByte As Byte()) As Boolean
+    Private Function IsDataLts(ByRef buffer As String, ByRef xData As String, ByRef xDataByte As Byte()) As Boolean
         Dim index As Integer = 0
-        IsDataLTF = False
+        IsDataLts = False
 
         ' Takes one field up to the unit separator and decodes it from base64. It gives back both
         ' the raw bytes and their UTF-8 text, and removes the field and its separator from buffer.
@@ -532,7 +532,7 @@ Partial Public Class Tablero
             xData = System.Text.Encoding.UTF8.GetString(xDataByte)
 
             buffer = buffer.Substring(index + 1)
-            IsDataLTF = True
+            IsDataLts = True
         End If
     End Function
     Private Function ReadFileLts(filename As Object) As Boolean
@@ -561,7 +561,7 @@ Partial Public Class Tablero
             If filecontent.IndexOf(ChrW(27)) + 1 = filecontent.LastIndexOf(ChrW(27)) Then
                 Exit While
             Else
-                If IsDataLTF(filecontent, data, xCard) Then
+                If IsDataLts(filecontent, data, xCard) Then
                     ProcessDataLts(data, xCard)
                     data = Nothing
                     xCard = Nothing
@@ -574,7 +574,7 @@ Partial Public Class Tablero
         ' Drops the closing ESC pair so only card fields remain to be split.
         filecontent = filecontent.Remove(filecontent.IndexOf(ChrW(27)))
 
-        While IsDataLTF(filecontent, data, xCard)
+        While IsDataLts(filecontent, data, xCard)
             ProcessDataLts(data, xCard)
             data = Nothing
             xCard = Nothing
@@ -582,7 +582,7 @@ Partial Public Class Tablero
 
 
         If filecontent.Length > 0 Then
-            IsDataLTF(filecontent, data, xCard)
+            IsDataLts(filecontent, data, xCard)
             ProcessDataLts(data, xCard)
             data = Nothing
             xCard = Nothing

@@ -29,13 +29,13 @@ Public Class SaveTests
             Pump(Function() Opened.Contains(Path.Combine(folder, saved)), 10)
         Next
         Assert.DoesNotContain("lectura.lts", Opened)
-        ' The .lts file: a header, then five base64 fields a position, read back by IsDataLTF.
+        ' The .lts file: a header, then five base64 fields a position, read back by IsDataLts.
         Dim lts As String = File.ReadAllText(Path.Combine(folder, "lectura.lts"))
         Assert.StartsWith("Tarot Ludus Triumphorum File" & ChrW(27), lts)
         Dim rest As String = lts.Substring(lts.IndexOf(ChrW(27)) + 1)
         Dim fields As New List(Of String)
         Dim args As Object() = {rest, "", Nothing}
-        Do While CBool(CallPrivate("IsDataLTF", args))
+        Do While CBool(CallPrivate("IsDataLts", args))
             fields.Add(CStr(args(1)))
         Loop
         Assert.Equal(50, fields.Count)
