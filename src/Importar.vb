@@ -11,7 +11,7 @@ Public Class Importar
         ChangeLocaleCultureRunTime(Me, Nothing, Me.ToolTip1, True)
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBackCard.Click
+    Private Sub btnBackCard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBackCard.Click
         Dim imagen As Bitmap
         Dim OperacionArchivo As New OpenFileDialog()
         Dim numeroArchivos As Integer = 0

@@ -2,7 +2,7 @@ Option Compare Text
 
 Public NotInheritable Class SplashScreenLD
 
-    Private Sub SplashScreen1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub SplashScreenLD_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Configurar el cuadro de diálogo en tiempo de ejecución.
 
         If My.Application.Info.Title <> "" Then

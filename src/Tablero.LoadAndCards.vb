@@ -284,8 +284,8 @@ Private Sub pbMonton_MouseUp(ByVal sender As System.Object, ByVal e As System.Wi
                 If MsgBox(My.Resources.Text.SET_END, vbQuestion + vbYesNo, My.Application.Info.Trademark) = vbNo Then Exit Sub 'Y PREGUNTAR SI QUIERE REPETIR EL JUEGO O CONTINUAR
                 Me.Focus()                                      'ENFOCAR EL TABLERO DE NUEVO
                 If CargarTirada(TIRADAACTUAL) <> -1 Then
-                    mnuFormatoCentrarHorizontal_Click(sender, e)        'CENTRAR HORIZONTAL
-                    mnuFormatoCentrarVertical_Click(sender, e)          'CENTRAR VERTICAL
+                    mnuTableroCentrarHorizontal_Click(sender, e)        'CENTRAR HORIZONTAL
+                    mnuTableroCentrarVertical_Click(sender, e)          'CENTRAR VERTICAL
                 End If
                 posicion = 0
                 Exit Sub

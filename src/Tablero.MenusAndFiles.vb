@@ -294,8 +294,8 @@ Partial Public Class Tablero
 
     Private Sub mnuTiradaCentrarAlCargar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTiradaCentrarAlCargar.Click
         If mnuTiradaCentrarAlCargar.CheckState = CheckState.Checked Then
-            mnuFormatoCentrarHorizontal_Click(sender, e)
-            mnuFormatoCentrarVertical_Click(sender, e)
+            mnuTableroCentrarHorizontal_Click(sender, e)
+            mnuTableroCentrarVertical_Click(sender, e)
             Estado(sender, 0)
         End If
 

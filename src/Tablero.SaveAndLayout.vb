@@ -267,11 +267,11 @@ Partial Public Class Tablero
         EFECTOMOVIMIENTO = False
     End Sub
 
-    Private Sub mnuFormatoNumero_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTableroNumero.CheckStateChanged
+    Private Sub mnuTableroNumero_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTableroNumero.CheckStateChanged
         Refresh()
     End Sub
 
-    Private Sub mnuCartaEfecto_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTableroEfecto.Click
+    Private Sub mnuTableroEfecto_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTableroEfecto.Click
         Estado(sender, 0)
     End Sub
 
@@ -294,7 +294,7 @@ Partial Public Class Tablero
         val2 = temp
     End Sub
 
-    Private Sub mnuFormatoCentrarHorizontal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTableroCentrarHorizontal.Click
+    Private Sub mnuTableroCentrarHorizontal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTableroCentrarHorizontal.Click
         Dim MovimientoX As Integer = 0
         Dim i As Integer
         Dim ii As Integer
@@ -338,7 +338,7 @@ Partial Public Class Tablero
 
     End Sub
 
-    Private Sub mnuFormatoCentrarVertical_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTableroCentrarVertical.Click
+    Private Sub mnuTableroCentrarVertical_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTableroCentrarVertical.Click
         Dim MovimientoY As Integer = 0
         Dim i As Integer
         Dim ii As Integer
@@ -380,7 +380,7 @@ Partial Public Class Tablero
 
     End Sub
 
-    Private Sub mnuFormatoAlinearVertical_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTableroAlinearVertical.Click
+    Private Sub mnuTableroAlinearVertical_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTableroAlinearVertical.Click
         Dim PosicionY As Integer = 0
         Dim i As Integer
         Dim ii As Integer
@@ -419,7 +419,7 @@ Partial Public Class Tablero
 
     End Sub
 
-    Private Sub mnuFormatoAlinearHorizontal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTableroAlinearHorizontal.Click
+    Private Sub mnuTableroAlinearHorizontal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTableroAlinearHorizontal.Click
         Dim PosicionX As Integer = 0
         Dim i As Integer
         Dim ii As Integer
@@ -464,14 +464,14 @@ Partial Public Class Tablero
         Dim sender1 As Object = CartaActual
         Dim sender2 As Object = CartaActual
 
-        mnuFormatoAlinearHorizontal_Click(sender1, e)
-        mnuFormatoAlinearVertical_Click(sender2, e)
+        mnuTableroAlinearHorizontal_Click(sender1, e)
+        mnuTableroAlinearVertical_Click(sender2, e)
         ' This raises the card last so it sits on top of the cards it was aligned with.
         CartaActual.BringToFront()
 
     End Sub
 
-    Private Sub mnuFormatoMoverIzquierda_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTableroMoverIzquierda.Click
+    Private Sub mnuTableroMoverIzquierda_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTableroMoverIzquierda.Click
         Dim CoordenadaX As Integer = 0
         Dim i As Integer
         Dim ii As Integer
@@ -536,7 +536,7 @@ Partial Public Class Tablero
 
     End Sub
 
-    Private Sub mnuFormatoMoverDerecha_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTableroMoverDerecha.Click
+    Private Sub mnuTableroMoverDerecha_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTableroMoverDerecha.Click
         Dim CoordenadaX As Integer = 0
         Dim i As Integer
         Dim ii As Integer
@@ -667,7 +667,7 @@ Partial Public Class Tablero
         Next
     End Sub
 
-    Private Sub DalíToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuBarajaDali.Click
+    Private Sub mnuBarajaDali_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuBarajaDali.Click
         Dim item As Object
         Dim img As PictureBox
 

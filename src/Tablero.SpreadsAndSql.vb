@@ -5,7 +5,7 @@ Imports System.Data.OleDb
 Partial Public Class Tablero
     Inherits System.Windows.Forms.Form
 
-    Private Sub mnuSalir_Click(sender As Object, e As EventArgs) Handles mnuTarotSalir.Click
+    Private Sub mnuTarotSalir_Click(sender As Object, e As EventArgs) Handles mnuTarotSalir.Click
         If Me.modo = Mode.Desing Then
             ' Asks before leaving design mode only when cards are placed and not saved.
             If ArrayCount(ImgCartas) > 0 And Not Saved Then
@@ -179,8 +179,8 @@ Partial Public Class Tablero
                 ' Centering runs only after a load that returned cards.
                 If Me.mnuTiradaCentrarAlCargar.CheckState = CheckState.Checked Then
                     ' CLICK EN EL MENU CENTRAR VERTICAL Y HORIZONTAL
-                    Me.mnuFormatoCentrarHorizontal_Click(sender, e)
-                    Me.mnuFormatoCentrarVertical_Click(sender, e)
+                    Me.mnuTableroCentrarHorizontal_Click(sender, e)
+                    Me.mnuTableroCentrarVertical_Click(sender, e)
                 End If
 
                 Estado(sender, 0)
@@ -265,7 +265,7 @@ Partial Public Class Tablero
     End Sub
 
 
-    Private Sub mnuCartaEliminar_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEliminar.Click
+    Private Sub mnuEliminar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEliminar.Click
 
         Dim pos As Int16 = 0
         Dim CountRows As Integer = 0

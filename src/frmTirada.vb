@@ -40,7 +40,7 @@ Public Class frmTirada
         End If
     End Sub
 
-    Private Sub Lectura_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmTirada_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         ' Each spread the window loads starts unsaved, also when a closed design's window is reused.
         Saved = False
         ' Kept hidden while filters, size and position change, and shown again at the end.
