@@ -235,24 +235,24 @@ Public Class Publish
             LnkPublish.Visible = True
             lblLink.Visible = True
 
-            Dim ink As String = LnkPublish.Text
+            Dim link As String = LnkPublish.Text
 
-            If ink.Contains("ftp://") Then
+            If link.Contains("ftp://") Then
 
 
-                ink = ink.Substring(ink.IndexOf("/") + 2)
+                link = link.Substring(link.IndexOf("/") + 2)
 
-                If ink.Contains("www") Then
+                If link.Contains("www") Then
 
-                    ink = "http://" + ink
+                    link = "http://" + link
 
                 Else
 
-                    ink = "http://www." + ink
+                    link = "http://www." + link
 
                 End If
 
-                LnkPublish.Text = ink
+                LnkPublish.Text = link
 
             End If
 

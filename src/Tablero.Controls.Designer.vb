@@ -58,7 +58,7 @@ Partial Class Tablero
     Friend WithEvents mnuFondoEstablecer As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TableAdapterManager1 As Tarot_2.TAROTDataSetTableAdapters.TableAdapterManager
     Friend WithEvents TCELESTETableAdapter As Tarot_2.TAROTDataSetTableAdapters.TCELESTETableAdapter
-    Friend WithEvents TCRUZ_CELTATAbleAdapter As Tarot_2.TAROTDataSetTableAdapters.TCRUZ_CELTATableAdapter
+    Friend WithEvents TCRUZ_CELTATableAdapter As Tarot_2.TAROTDataSetTableAdapters.TCRUZ_CELTATableAdapter
     Friend WithEvents tmrParpadeo As System.Windows.Forms.Timer
     Friend WithEvents lblEstado As System.Windows.Forms.Label
     Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator

@@ -89,7 +89,7 @@ Partial Class Tablero
         Me.TarotDataSet1 = New Tarot_2.TAROTDataSet()
         Me.BindingSource = New System.Windows.Forms.BindingSource(Me.components)
         Me.TableAdapterManager1 = New Tarot_2.TAROTDataSetTableAdapters.TableAdapterManager()
-        Me.TCRUZ_CELTATAbleAdapter = New Tarot_2.TAROTDataSetTableAdapters.TCRUZ_CELTATableAdapter()
+        Me.TCRUZ_CELTATableAdapter = New Tarot_2.TAROTDataSetTableAdapters.TCRUZ_CELTATableAdapter()
         Me.TCELESTETableAdapter = New Tarot_2.TAROTDataSetTableAdapters.TCELESTETableAdapter()
         CType(Me.pbMonton, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.mnuPrincipal.SuspendLayout()
@@ -580,9 +580,9 @@ Partial Class Tablero
         Me.TableAdapterManager1.TCRUZ_CELTATableAdapter = Nothing
         Me.TableAdapterManager1.UpdateOrder = Tarot_2.TAROTDataSetTableAdapters.TableAdapterManager.UpdateOrderOption.InsertUpdateDelete
         '
-        'TCRUZ_CELTATAbleAdapter
+        'TCRUZ_CELTATableAdapter
         '
-        Me.TCRUZ_CELTATAbleAdapter.ClearBeforeFill = True
+        Me.TCRUZ_CELTATableAdapter.ClearBeforeFill = True
         '
         'TCELESTETableAdapter
         '

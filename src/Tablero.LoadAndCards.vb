@@ -137,7 +137,7 @@ Private Sub Tablero_Load(ByVal sender As System.Object, ByVal e As System.EventA
 
         CheckDataBaseFile(Language.GetDataBaseName(Nothing), True)
         'LOS DATOS QUE GENERA
-        TCRUZ_CELTATAbleAdapter.Fill(TarotDataSet1.TCRUZ_CELTA)
+        TCRUZ_CELTATableAdapter.Fill(TarotDataSet1.TCRUZ_CELTA)
         TCELESTETableAdapter.Fill(TarotDataSet1.TCELESTE)
 
         Randomize()                                             'RANDOMIZAR
@@ -150,7 +150,7 @@ Private Sub Tablero_Load(ByVal sender As System.Object, ByVal e As System.EventA
 
         With mnuBaraja.DropDownItems
 
-            Dim notfound As Boolean = False
+            Dim found As Boolean = False
 
             For Each valor As Object In mnuBaraja.DropDownItems
 
@@ -160,7 +160,7 @@ Private Sub Tablero_Load(ByVal sender As System.Object, ByVal e As System.EventA
                     If valor.Tag = BARAJAACTUAL Then 'buscamos el tag contenga el texto de la constante BARAJAACTUAL
 
                         mnuBarajaDefault_Click(valor, e)
-                        notfound = True
+                        found = True
 
                     Else
 
@@ -171,7 +171,7 @@ Private Sub Tablero_Load(ByVal sender As System.Object, ByVal e As System.EventA
                 End If
             Next
 
-            If Not notfound Then
+            If Not found Then
                 BARAJAACTUAL = "LUDUS TRIUMPHORUM"
             End If
 

@@ -247,7 +247,7 @@ Partial Public Class Tablero
 
     End Sub
 
-    Private Function DBGetColumValue(SelectCommand As String, ColunmName As String) As Object
+    Private Function DBGetColumnValue(SelectCommand As String, ColumnName As String) As Object
         Dim ds1 As New DataSet
         Dim da As OleDbDataAdapter
         Dim dt As DataTable = New DataTable
@@ -267,7 +267,7 @@ Partial Public Class Tablero
             For Each dr As DataRow In dt.Rows
 
 
-                x = dr(ColunmName)
+                x = dr(ColumnName)
 
             Next
 
@@ -308,7 +308,7 @@ Partial Public Class Tablero
     Private Sub LanguageToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EspañolToolStripMenuItem.Click
 
         Dim ci As System.Globalization.CultureInfo = Nothing
-        Dim Ptr As String
+        Dim CultureName As String
         Dim mn As ToolStripMenuItem = sender
         Dim EnableShared As Boolean = mnuShared.Enabled
         ' The language menu stays disabled while the culture changes. It is re-enabled on both the
@@ -325,8 +325,8 @@ Partial Public Class Tablero
 
         ' The culture code is the five characters just before the last one in the menu text, for
         ' example "Español (es-ES)" gives "es-ES".
-        Ptr = mn.Text.Substring(mn.Text.Length - 6, 5)
-        ci = New Globalization.CultureInfo(Ptr)
+        CultureName = mn.Text.Substring(mn.Text.Length - 6, 5)
+        ci = New Globalization.CultureInfo(CultureName)
         StatusTextSender(My.Resources.Text.STATUS_CHANGING_CULTURE & " " & ci.ToString, True)
         If Not ChangeLocaleCultureRunTime(Me, ci, ToolTip1, True) Then
             StatusTextSender(My.Resources.Text.STATUS_CHANGED_CULTURE_FAIL, True)
@@ -342,7 +342,7 @@ Partial Public Class Tablero
         CargarMenu()
         ' The chosen language is saved only after the culture change has succeeded and the menus
         ' have been rebuilt.
-        My.Settings.SettingIdioma = Ptr
+        My.Settings.SettingIdioma = CultureName
         StatusTextSender(My.Resources.Text.STATUS_CHANGED_CULTURE & " " & ci.ToString, True)
         mnuIdioma.Enabled = True
         mnuShared.Enabled = EnableShared
@@ -424,15 +424,15 @@ Partial Public Class Tablero
             ' i pairs with ImgCartas(i - 1).
             For i As Integer = 1 To itemCount
 
-                header &= Convert.ToBase64String(StringToBytes(DBGetColumValue("SELECT REPRESENTA FROM [T" & TIRADAACTUAL & "] WHERE POSICION=" & i, "REPRESENTA"))) & ChrW(31)
-                header &= Convert.ToBase64String(StringToBytes(DBGetColumValue("SELECT EXPLICACION FROM [T" & TIRADAACTUAL & "] WHERE POSICION=" & i, "EXPLICACION"))) & ChrW(31)
+                header &= Convert.ToBase64String(StringToBytes(DBGetColumnValue("SELECT REPRESENTA FROM [T" & TIRADAACTUAL & "] WHERE POSICION=" & i, "REPRESENTA"))) & ChrW(31)
+                header &= Convert.ToBase64String(StringToBytes(DBGetColumnValue("SELECT EXPLICACION FROM [T" & TIRADAACTUAL & "] WHERE POSICION=" & i, "EXPLICACION"))) & ChrW(31)
                 ' Card images are stored scaled to 83 by 118 pixels, so each image field has a
                 ' bounded size whatever the source image was.
                 header &= Convert.ToBase64String(Redimensionar(ImgCartas(i - 1).Image, 83, 118)) & ChrW(31)
                 ' Card IDs in the C table are one higher than the zero-based PictureBox tag, for
                 ' example tag 0 reads ID 1.
-                header &= Convert.ToBase64String(StringToBytes(DBGetColumValue("SELECT ARCANO FROM [C" & BARAJAACTUAL & "] WHERE ID=" & ImgCartas(i - 1).Tag + 1, "ARCANO"))) & ChrW(31)
-                header &= Convert.ToBase64String(StringToBytes(DBGetColumValue("SELECT SIGNIFICADO FROM [C" & BARAJAACTUAL & "] WHERE ID=" & ImgCartas(i - 1).Tag + 1, "SIGNIFICADO"))) & ChrW(31)
+                header &= Convert.ToBase64String(StringToBytes(DBGetColumnValue("SELECT ARCANO FROM [C" & BARAJAACTUAL & "] WHERE ID=" & ImgCartas(i - 1).Tag + 1, "ARCANO"))) & ChrW(31)
+                header &= Convert.ToBase64String(StringToBytes(DBGetColumnValue("SELECT SIGNIFICADO FROM [C" & BARAJAACTUAL & "] WHERE ID=" & ImgCartas(i - 1).Tag + 1, "SIGNIFICADO"))) & ChrW(31)
 
             Next
             header &= ChrW(27) & ChrW(27)
@@ -469,10 +469,10 @@ Partial Public Class Tablero
             End If
 
             For i As Integer = 1 To ArrayCount(ImgCartas)
-                Dim Representa = H(DBGetColumValue("SELECT REPRESENTA FROM [T" & TIRADAACTUAL & "] WHERE POSICION=" & i, "REPRESENTA"))
-                Dim Explicacion = H(DBGetColumValue("SELECT EXPLICACION FROM [T" & TIRADAACTUAL & "] WHERE POSICION=" & i, "EXPLICACION"))
-                Dim Arcano = H(DBGetColumValue("SELECT ARCANO FROM [C" & BARAJAACTUAL & "] WHERE ID=" & ImgCartas(i - 1).Tag + 1, "ARCANO"))
-                Dim Significado = H(DBGetColumValue("SELECT SIGNIFICADO FROM [C" & BARAJAACTUAL & "] WHERE ID=" & ImgCartas(i - 1).Tag + 1, "SIGNIFICADO"))
+                Dim Representa = H(DBGetColumnValue("SELECT REPRESENTA FROM [T" & TIRADAACTUAL & "] WHERE POSICION=" & i, "REPRESENTA"))
+                Dim Explicacion = H(DBGetColumnValue("SELECT EXPLICACION FROM [T" & TIRADAACTUAL & "] WHERE POSICION=" & i, "EXPLICACION"))
+                Dim Arcano = H(DBGetColumnValue("SELECT ARCANO FROM [C" & BARAJAACTUAL & "] WHERE ID=" & ImgCartas(i - 1).Tag + 1, "ARCANO"))
+                Dim Significado = H(DBGetColumnValue("SELECT SIGNIFICADO FROM [C" & BARAJAACTUAL & "] WHERE ID=" & ImgCartas(i - 1).Tag + 1, "SIGNIFICADO"))
 
                 If Html Then
                     Texto.AppendLine(String.Format("<h2>{0}. {1}</h2><p>{2}</p><h3>{3}</h3><p>{4}</p>", i, Representa, Explicacion, Arcano, Significado))

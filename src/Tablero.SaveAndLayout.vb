@@ -614,14 +614,14 @@ Partial Public Class Tablero
     End Sub
 
     Private Sub IgualarEspacioHorizontal()
-        Dim AnchoCarta As Integer
+        Dim PosicionX As Integer
         Dim i As Integer, ini As Integer
         Dim ii As Integer
         Dim j As Integer
         Dim VectorImagen As Array
         Dim Separacion As Integer = 0
 
-        AnchoCarta = 0
+        PosicionX = 0
         ini = 0
         Separacion = 0
 
@@ -649,10 +649,10 @@ Partial Public Class Tablero
         Separacion = CInt((Me.Width - pbMonton.Width * ii) / (ii + 1))
 
         '-- Ahora nos metemos con el movimiento
-        AnchoCarta = Separacion
+        PosicionX = Separacion
         For i = 0 To ii - 1
-            VectorImagen(i).Location = New Point(AnchoCarta, VectorImagen(i).Location.Y)
-            AnchoCarta = AnchoCarta + pbMonton.Width + Separacion
+            VectorImagen(i).Location = New Point(PosicionX, VectorImagen(i).Location.Y)
+            PosicionX = PosicionX + pbMonton.Width + Separacion
         Next
 
     End Sub

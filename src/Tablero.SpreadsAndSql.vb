@@ -356,7 +356,7 @@ Partial Public Class Tablero
     End Function
 
     Public Function SqlCreateTable(ByVal Table As DataTable) As Boolean
-        Dim Converter As OleDbConnection = New OleDbConnection(Language.LastConnectionString)
+        Dim Connection As OleDbConnection = New OleDbConnection(Language.LastConnectionString)
         Dim cmd As OleDbCommand = New OleDbCommand()
         Dim insertQuery As String = "CREATE TABLE [" & Table.TableName & "] ("
         Dim SaveOK As Boolean = True
@@ -385,11 +385,11 @@ Partial Public Class Tablero
         insertQuery = insertQuery & ");"
 
         ' CARGAR LA CONSULTA SQL
-        cmd.Connection = Converter
+        cmd.Connection = Connection
         cmd.CommandText = insertQuery
         Try
             ' ABRIR CONEXION
-            Converter.Open()
+            Connection.Open()
             cmd.ExecuteNonQuery()
         Catch ex As Exception
             SaveOK = False
@@ -397,7 +397,7 @@ Partial Public Class Tablero
             ErrorLog(ex)
         Finally
             ' CERRAR LA CONEXION
-            Converter.Close()
+            Connection.Close()
         End Try
 
         Return SaveOK
@@ -422,7 +422,7 @@ Partial Public Class Tablero
     End Function
 
     Private Function SqlExecute(ByVal connectionString As String, ByVal query As String, Optional ByVal parameters As Object = Nothing) As Boolean
-        Dim Converter As OleDbConnection = New OleDbConnection(connectionString)
+        Dim Connection As OleDbConnection = New OleDbConnection(connectionString)
         Dim cmd As OleDbCommand = New OleDbCommand()
 
         Dim parameterText As String = Nothing
@@ -431,7 +431,7 @@ Partial Public Class Tablero
         Dim SaveOK As Boolean = True
 
         ' CARGAR LA CONSULTA SQL
-        cmd.Connection = Converter
+        cmd.Connection = Connection
         cmd.CommandText = query
 
         ' CARGAR PARAMETROS
@@ -454,7 +454,7 @@ Partial Public Class Tablero
 
         Try
             ' ABRIR CONEXION
-            Converter.Open()
+            Connection.Open()
             cmd.ExecuteNonQuery()
         Catch ex As Exception
             SaveOK = False
@@ -465,7 +465,7 @@ Partial Public Class Tablero
             cmd.Dispose()
 
             ' CERRAR LA CONEXIÓN
-            Converter.Close()
+            Connection.Close()
         End Try
 
         Return SaveOK
@@ -572,11 +572,11 @@ Partial Public Class Tablero
             Dim DT As DataTable
             Dim COL As Integer, ROW As Integer
 
-            Using Converter As OleDbConnection = New OleDbConnection(ConnectionString)
-                Converter.Open()
+            Using Connection As OleDbConnection = New OleDbConnection(ConnectionString)
+                Connection.Open()
                 ' The restriction array is catalog, schema, table name, table type. "TABLE" keeps
                 ' user tables and leaves out views and system tables.
-                DT = Converter.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, "TABLE"})
+                DT = Connection.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, "TABLE"})
                 For COL = 0 To (DT.Columns.Count - 1)
                     If DT.Columns(COL).ColumnName = "TABLE_NAME" Then
                         For ROW = 0 To (DT.Rows.Count - 1)

@@ -331,7 +331,7 @@ Partial Public Class Tablero
         Dim MenuElement As ToolStripMenuItem
         Dim MenuArray As ArrayList
         Dim item As String
-        Dim flag As Boolean = False
+        Dim UnknownTable As Boolean = False
 
         MenuArray = GetTables("")
 
@@ -386,7 +386,7 @@ Partial Public Class Tablero
 
                     ' Ignoramos la referencia
 
-                    flag = True
+                    UnknownTable = True
 
                 End If
 
@@ -413,7 +413,7 @@ Partial Public Class Tablero
             Next
 
 
-            If flag Then
+            If UnknownTable Then
 
                 MsgBox(My.Resources.Text.LOAD_MENU_ERROR,
                    MsgBoxStyle.Exclamation,
