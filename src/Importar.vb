@@ -48,7 +48,7 @@ Public Class Importar
                 Me.pbBackCard.Tag = sFichero
                 Me.ToolTip1.SetToolTip(pbBackCard, sFichero)
             Catch ex As Exception
-                MsgBox(String.Format(My.Resources.Text.IMPORT_LOAD_IMAGE_ERROR, ""), CType(MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, MsgBoxStyle), My.Application.Info.Trademark)
+                MsgBox(String.Format(My.Resources.Text.IMPORT_LOAD_IMAGE_ERROR, ""), MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, My.Application.Info.Trademark)
                 Tablero.ErrorLog(ex)
                 Me.Cursor = Cursors.Default
                 OperacionArchivo.Dispose()
@@ -89,7 +89,7 @@ Public Class Importar
         If numeroArchivos < 22 Then
             Me.Cursor = Cursors.Default
             ' Answering Yes goes on with fewer than 22 cards; only No cancels.
-            If MsgBox(String.Format(My.Resources.Text.IMPORT_IMAGES_MIN, numeroArchivos.ToString()), CType(MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, MsgBoxStyle), My.Application.Info.Trademark) = MsgBoxResult.No Then OperacionArchivo.Dispose() : Exit Sub
+            If MsgBox(String.Format(My.Resources.Text.IMPORT_IMAGES_MIN, numeroArchivos.ToString()), MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, My.Application.Info.Trademark) = MsgBoxResult.No Then OperacionArchivo.Dispose() : Exit Sub
         End If
 
         ' Elegimos 78 cartas
@@ -97,7 +97,7 @@ Public Class Importar
             Me.Cursor = Cursors.Default
             ' MsgBox with OkOnly returns Ok, which converts to True, so more than 78 files always
             ' ends the handler here.
-            If MsgBox(String.Format(My.Resources.Text.IMPORT_IMAGES_MAX, numeroArchivos.ToString()), CType(MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation, MsgBoxStyle), My.Application.Info.Trademark) Then OperacionArchivo.Dispose() : Exit Sub
+            If MsgBox(String.Format(My.Resources.Text.IMPORT_IMAGES_MAX, numeroArchivos.ToString()), MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation, My.Application.Info.Trademark) Then OperacionArchivo.Dispose() : Exit Sub
         End If
 
         ' Vaciamos todos los elementos del comboBox
@@ -116,7 +116,7 @@ Public Class Importar
                 Me.cmbCartas.SelectedItem = sFichero.Substring(sFichero.LastIndexOf("\") + 1) & " =" & sFichero
             Catch ex As Exception
                 Me.Cursor = Cursors.Default
-                MsgBox(String.Format(My.Resources.Text.IMPORT_LOAD_IMAGE_ERROR, ""), CType(MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, MsgBoxStyle), My.Application.Info.Trademark)
+                MsgBox(String.Format(My.Resources.Text.IMPORT_LOAD_IMAGE_ERROR, ""), MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, My.Application.Info.Trademark)
                 Tablero.ErrorLog(ex)
                 ' A failing file ends the import; entries added before it stay in the list.
                 OperacionArchivo.Dispose()
@@ -145,7 +145,7 @@ Public Class Importar
             Me.pbCard.Image.Dispose()
             Me.pbCard.Image = imagen
         Catch ex As Exception
-            MsgBox(String.Format(My.Resources.Text.IMPORT_LOAD_IMAGE_ERROR, ""), CType(MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, MsgBoxStyle), My.Application.Info.Trademark)
+            MsgBox(String.Format(My.Resources.Text.IMPORT_LOAD_IMAGE_ERROR, ""), MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, My.Application.Info.Trademark)
             Tablero.ErrorLog(ex)
         End Try
         Me.Cursor = Cursors.Default
@@ -163,7 +163,7 @@ Public Class Importar
             Dim ms As New MemoryStream(imagen)
             Return Drawing.Image.FromStream(ms)
         Catch ex As Exception
-            MsgBox(String.Format(My.Resources.Text.IMPORT_LOAD_IMAGE_ERROR, ""), CType(MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, MsgBoxStyle), My.Application.Info.Trademark)
+            MsgBox(String.Format(My.Resources.Text.IMPORT_LOAD_IMAGE_ERROR, ""), MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, My.Application.Info.Trademark)
             Tablero.ErrorLog(ex)
             ' Callers get Nothing after the message has been shown.
             Return Nothing
@@ -200,7 +200,7 @@ Public Class Importar
            cmbCartas.Items.Count = 0 OrElse _
            pbBackCard.Tag Is Nothing Then
 
-            MsgBox(My.Resources.Text.IMPORT_TXT, CType(MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, MsgBoxStyle), My.Application.Info.Trademark)
+            MsgBox(My.Resources.Text.IMPORT_TXT, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly, My.Application.Info.Trademark)
             Exit Sub
         End If
 

@@ -15,7 +15,7 @@ Module Language
 
     Friend Function ChangeLocaleDataBaseName(Optional ByVal Culture As String = "") As String
 
-        Dim LocaleDataBaseName As String = DefaultConnectionString
+        Dim LocaleDataBaseName As String
 
         ' An empty culture means the last culture applied.
         If Culture = "" Then Culture = LastCulture.ToString

@@ -62,7 +62,7 @@ Partial Public Class Tablero
 
                     Dim file_uncompress, ruta_uncompres As String
 
-                    file_uncompress = AppPath & "Download\" & DataBaseName.Substring(0, DataBaseName.LastIndexOf(".")) & ".zip"
+                    file_uncompress = AppPath & "Download\" & DB_Name & ".zip"
                     ruta_uncompres = AppPath & "Download"
 
                     'EXTRAER EL ZIP
@@ -196,7 +196,7 @@ Private Sub Tablero_Load(ByVal sender As System.Object, ByVal e As System.EventA
     Catch ex As Exception                                           'CAPTURAR EXCEPCIONES
         MsgBox(My.Resources.Text.FORM_LOAD_APPLICATION_ERROR, vbCritical, My.Application.Info.Trademark)
         ErrorLog(ex)
-    End Try:                                                        'PONER AQUI SI PASA ALGO EN MEDIO DE UN PROCEDIMIENTO o END IF
+    End Try                                                         'PONER AQUI SI PASA ALGO EN MEDIO DE UN PROCEDIMIENTO o END IF
 End Sub
 
 Private Sub pbMonton_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pbMonton.MouseDown
@@ -329,14 +329,12 @@ Private Sub pbMonton_MouseUp(ByVal sender As System.Object, ByVal e As System.Wi
     End If
 End Sub
 Private Sub EfectoCartas(ByVal dir As Short)
-    Dim temp As PictureBox = New PictureBox()
+    Dim temp As PictureBox
 
     If mnuTableroEfecto.CheckState <> CheckState.Checked Then Exit Sub 'SI NO ESTA MARCADO EFECTO DE CARTAS SALIR
 
     EFECTOMOVIMIENTO = True
-    Dim tmpvalue As Integer = ImgCartas.Length - 1
-
-    For i As Short = 0 To tmpvalue
+    For i As Short = 0 To ImgCartas.Length - 1
         ImgCartas(i).Visible = False 'que no vuelva a entrar
         temp = ImgCartas(i)
         temp.Visible = True
@@ -363,9 +361,7 @@ Protected Friend Sub BorrarTablero()
     'SI NO HAY CARTAS SALIR
     If ArrayCount(ImgCartas) = 0 Then Exit Sub
 
-    Dim tempvalue As Integer = ImgCartas.Length - 1
-
-    For i As Short = 0 To tempvalue
+    For i As Short = 0 To ImgCartas.Length - 1
 
         If IsNothing(ImgCartas(i)) Then
             ReDim Preserve ImgCartas(i - 1)
@@ -378,10 +374,8 @@ Protected Friend Sub BorrarTablero()
     EfectoCartas(-1)                                            'LLAMAR AL EFECTO CON DIRECCION CONTRARIA
 
 
-    tempvalue = ImgCartas.Length - 1
-
     'BORRAR LAS CARTAS
-    For i As Short = 0 To tempvalue
+    For i As Short = 0 To ImgCartas.Length - 1
         ImgCartas(i).Visible = False                        'OCULTARLA
         Controls.Remove(ImgCartas(i))                       'BORRARLA del control
         My.Application.DoEvents()                           'VOLVER A REPINTAR EL TABLERO

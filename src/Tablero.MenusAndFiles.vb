@@ -10,8 +10,8 @@ Partial Public Class Tablero
 
 
     Friend Function GetImageCard(BarName As String, c As Object) As Image
-        Dim da As New System.Data.OleDb.OleDbDataAdapter
-        Dim ds1 As New DataSet
+        Dim da As OleDbDataAdapter = Nothing
+        Dim ds1 As DataSet = Nothing
         Dim image As Image
 
         If IsNothing(c) Then
@@ -68,7 +68,7 @@ Partial Public Class Tablero
 
         sender.CheckState = CheckState.Checked
 
-        BARAJAACTUAL = CStr(sender.tag.ToString).ToUpper
+        BARAJAACTUAL = sender.tag.ToString.ToUpper
 
         ' Tag -1 makes GetImageCard return the pile image for the newly chosen deck.
         pbMonton.Tag = -1
@@ -250,8 +250,7 @@ Partial Public Class Tablero
     Private Function DBGetColumnValue(SelectCommand As String, ColumnName As String) As Object
         Dim ds1 As New DataSet
         Dim da As OleDbDataAdapter
-        Dim dt As DataTable = New DataTable
-        Dim dc As DataColumn = New DataColumn
+        Dim dt As DataTable
         Dim x As Object = Nothing
 
         Try
@@ -281,9 +280,8 @@ Partial Public Class Tablero
     End Function
 
     Private Function Redimensionar(ByVal Imagen As Image, ByVal width As Integer, ByVal height As Integer) As Byte()
-        Dim hi As Image = Imagen
         Dim rz As Byte()
-        Imagen = New Bitmap(hi, New Size(width, height))
+        Imagen = New Bitmap(Imagen, New Size(width, height))
         rz = Importar.ConvertToByteArray(Imagen)
         Imagen.Dispose()
 
@@ -392,8 +390,7 @@ Partial Public Class Tablero
     End Sub
 
     Private Function GetAppPath() As String
-        Dim appFolder As String = My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\"
-        Return appFolder
+        Return My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\"
     End Function
     Protected Friend Function GetVersion() As Version
         Dim ver As Version = My.Application.Info.Version
@@ -503,8 +500,7 @@ Partial Public Class Tablero
         ' Decoded fields of 512 characters or more are treated as card images and shown on the
         ' pile. Shorter ones are text and are shown in a message box.
         If buffer.Length >= 512 Then
-            Dim x As Image = Importar.ConvertByteArrayToImage(xByte)
-            pbMonton.Image = x
+            pbMonton.Image = Importar.ConvertByteArrayToImage(xByte)
         Else
             MsgBox(buffer)
         End If
@@ -599,7 +595,7 @@ Partial Public Class Tablero
         Dim Chars() As String = {"--", "\", "|", "/"}
 
         mnuRun.Text = Chars(mnuRunIndex)
-        mnuRunIndex += CShort(1)
+        mnuRunIndex += 1
 
         If mnuRunIndex > Chars.Count - 1 Then
             mnuRunIndex = 0

@@ -17,7 +17,7 @@ Partial Public Class Tablero
         Dim NameTabla As String = "T" & nombreTirada
         Dim pCol As DataColumn
         Dim dataSet As New DataSet
-        Dim myTable As New DataTable
+        Dim myTable As DataTable
         Dim myDataRow As DataRow
         Dim resultado As Boolean = False
         Dim adapter As New OleDbDataAdapter
@@ -461,11 +461,8 @@ Partial Public Class Tablero
 
     Private Sub mnuCartaAlinear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCartaAlinear.Click
 
-        Dim sender1 As Object = CartaActual
-        Dim sender2 As Object = CartaActual
-
-        mnuTableroAlinearHorizontal_Click(sender1, e)
-        mnuTableroAlinearVertical_Click(sender2, e)
+        mnuTableroAlinearHorizontal_Click(CartaActual, e)
+        mnuTableroAlinearVertical_Click(CartaActual, e)
         ' This raises the card last so it sits on top of the cards it was aligned with.
         CartaActual.BringToFront()
 
@@ -695,13 +692,8 @@ Partial Public Class Tablero
                     Continue For
                 End If
 
-                If img.Tag = -1 Then
-                    img.Image = GetImageCard(BARAJAACTUAL, img)
-                    img.Update()
-                Else
-                    img.Image = GetImageCard(BARAJAACTUAL, img)
-                    img.Update()
-                End If
+                img.Image = GetImageCard(BARAJAACTUAL, img)
+                img.Update()
             Next
         End If
 

@@ -31,8 +31,6 @@ Partial Public Class Tablero
 
     Private Sub SendEmailToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SendEmailToolStripMenuItem.Click
 
-        Dim Separador As String() = New String() {""}
-
         Dim MailTo As String = Nothing
 
 
@@ -173,9 +171,6 @@ Partial Public Class Tablero
     Protected Friend Function IsFontInstalled(ByVal Name As String) As Boolean
 
 
-        ' Never changes, so an unmatched name returns False.
-        Dim _isInstalled As Boolean = False
-
         Dim _fonts As New Drawing.Text.InstalledFontCollection
 
         For Each _font As FontFamily In _fonts.Families
@@ -186,7 +181,7 @@ Partial Public Class Tablero
             End If
         Next
 
-        Return _isInstalled
+        Return False
 
     End Function
 

@@ -28,9 +28,8 @@ Partial Public Class Tablero
     ''' read. The caller's Select Case depends on these three values.
     ''' </summary>
     Private Function CargarTirada(ByVal nombreTirada As String) As Integer
-        Dim NOMBRETABLA As String = "", POSICIONT As Point = New Point
+        Dim NOMBRETABLA As String = ""
 
-        Dim intNumeroTotalDeFilas As Integer = 1
         Dim RowsCount As Integer = 0
         Dim X As Integer, Y As Integer
 
@@ -54,9 +53,6 @@ Partial Public Class Tablero
 
         ' Repaints the cleared board and the new title before the deal starts.
         Me.Refresh()
-
-        POSICIONT.X = Me.pbMonton.Location.X
-        POSICIONT.Y = Me.pbMonton.Location.Y
 
         Dim data As DataTable = GetDataTable(ta, ds, "SELECT * FROM [" & NOMBRETABLA & "]", "", True)
         If data Is Nothing Then
@@ -427,7 +423,6 @@ Partial Public Class Tablero
 
         Dim parameterText As String = Nothing
         Dim parameter As OleDbParameter
-        Dim value As Object = Nothing
         Dim SaveOK As Boolean = True
 
         ' CARGAR LA CONSULTA SQL
@@ -444,8 +439,7 @@ Partial Public Class Tablero
                 If parameterText = "" Then
                     parameterText = xvalue.ToString
                 Else
-                    value = (xvalue)
-                    parameter = New OleDbParameter(parameterText, value)
+                    parameter = New OleDbParameter(parameterText, xvalue)
                     cmd.Parameters.Add(parameter)
                     parameterText = Nothing
                 End If

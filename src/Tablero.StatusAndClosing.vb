@@ -507,8 +507,6 @@ Partial Public Class Tablero
 
     Friend Sub Tablero_KeyUp(sender As Object, e As KeyEventArgs) Handles Me.KeyUp
 
-        Dim y As Integer
-
         ' With no cards dealt, a key press neither selects a card nor updates the status text.
         If ArrayCount(ImgCartas) = 0 Then Exit Sub
 
@@ -526,9 +524,7 @@ Partial Public Class Tablero
             ElseIf IsNothing(ImgCartas) = False Then
 
                 ' Once posicion is past the last index, the card before posicion is used instead.
-                y = posicion - 1
-
-                pbMonton_MouseUp(ImgCartas(y), New System.Windows.Forms.MouseEventArgs(MouseButtons.Left, 1, Control.MousePosition.X, Control.MousePosition.Y, 0))
+                pbMonton_MouseUp(ImgCartas(posicion - 1), New System.Windows.Forms.MouseEventArgs(MouseButtons.Left, 1, Control.MousePosition.X, Control.MousePosition.Y, 0))
 
             End If
 

@@ -51,7 +51,6 @@ Public Class frmTirada
 
         CLUDUSTRIUMPHORUMTableAdapter.Fill(Me.TAROTDataSet.CLUDUS_TRIUMPHORUM)
         TCELESTETableAdapter.Fill(Me.TAROTDataSet.TCELESTE)
-        Me.Icon = Tablero.Icon
         Me.Text = String.Format(My.Resources.Text.READING_FORM_TITLE, Tablero.TIRADAACTUAL, Tablero.BARAJAACTUAL)
         ' Doubling "]" keeps a spread name that contains "]" inside the bracketed table name. If
         ' no table comes back, the board is cleared and the form closes.
